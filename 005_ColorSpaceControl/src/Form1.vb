@@ -1,0 +1,12 @@
+Imports System.Drawing.Imaging
+Public Class Form1
+    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        ' The wrapper and its diagram already exist here, so one sample point can be set.
+        ColorSpaceControlWrapper1.xycontrolobj.SetXYData(1, 0.33, 0.45)
+
+    End Sub
+
+    Private Sub ColorSpaceControlWrapper1_Load(sender As Object, e As EventArgs)
+
+    End Sub
+End Class

@@ -1,0 +1,3 @@
+Public Class CaSetting
+
+End Class
