@@ -1,0 +1,7 @@
+#!/usr/bin/env bash
+# Builds every part and runs all tests under Mono (needs an X display in DISPLAY).
+set -euo pipefail
+cd "$(dirname "$0")/.."
+dotnet build Ca200Samples.slnx
+MONO_IOMAP=all mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" \
+  tests/Ca200Samples.Tests/bin/Debug/Ca200Samples.Tests.dll -noshadow -parallel none
