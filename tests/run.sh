@@ -4,4 +4,4 @@ set -euo pipefail
 cd "$(dirname "$0")/.."
 dotnet build Ca200Samples.slnx
 MONO_IOMAP=all mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" \
-  tests/Ca200Samples.Tests/bin/Debug/Ca200Samples.Tests.dll -noshadow -parallel none
+  tests/*/bin/Debug/*.Tests.dll -noshadow -parallel none
