@@ -91,7 +91,7 @@ HandleError:
         PicGraph.Visible = True
         picAnalog.Visible = True
 
-        Call CurrentData.Initialize()
+        Call typCurrentMeasurementData.Initialize()
 
     End Sub
     ''' <summary>
@@ -133,14 +133,14 @@ HandleError:
         For i = 6 To 65
             ' Maps dB to vertical units at 15 per 10 dB, with 0 dB at 20. For example, -20 dB
             ' gives 50 and -70 dB gives 125.
-            m_spect(i) = (-(1.5 * CurrentData.Gspect(i)) + 20)
+            m_spect(i) = (-(1.5 * typCurrentMeasurementData.Gspect(i)) + 20)
 
 
-            x1 = CurrentData.Gspect(i)
+            x1 = typCurrentMeasurementData.Gspect(i)
 
             ' 描画
-            If CurrentData.Gspect(i) <> -999 Then
-                If SpectMin <= CurrentData.Gspect(i) Then
+            If typCurrentMeasurementData.Gspect(i) <> -999 Then
+                If SpectMin <= typCurrentMeasurementData.Gspect(i) Then
                     x1 = (20 + (i * 4)) / twipstoPixXJeita
                     y1 = 250 / twipstoPixYJeita
 
