@@ -32,6 +32,11 @@ Partial Public Class FormGamma
     Dim lDisplayMode As Integer
 
     Dim lDataType As Integer
+    'Current data views cycled by UpBtn and DownBtn
+    Const cIndexCurrentDataXY As Integer = 0
+    Const cIndexCurrentDatauvT As Integer = 1
+    Const cIndexCurrentDataAB As Integer = 2
+    Const cIndexCurrentDataXYZ As Integer = 3
     Dim lGraghType As Integer
 
     Const WM_MOVE As Long = 562
@@ -89,6 +94,7 @@ Partial Public Class FormGamma
     Private WaitTime As Double 'Wait time conversion
 
 	Public WithEvents objCaControl As CaControl.CaControl
+	Public WithEvents xyControl1 As ColorSpaceControl.xyControl
 
     ''' <summary>
     ''' CurRowSelectedStart is the anchor row and CurRowSelected is the end row. Either can be the
@@ -879,10 +885,10 @@ ExceptionFailControl:
 
     Private Sub SetWait()
         Dim delayDuration As Double
-        delayDuration = Timer()
+        delayDuration = DateAndTime.Timer
         ' DoEvents keeps the form responsive during the settle time, so a Stop click can set bStop
         ' and end the wait early.
-        While Timer() < (delayDuration + WaitTime)
+        While DateAndTime.Timer < (delayDuration + WaitTime)
             System.Windows.Forms.Application.DoEvents()
             If bStop Then Exit While    '--
         End While
