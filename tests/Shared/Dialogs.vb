@@ -9,10 +9,13 @@ Public Class Dialogs
 
     Public ReadOnly Texts As New List(Of String)
     Private ReadOnly answer As DialogResult
+    Private ReadOnly act As Action(Of Form)
     Private WithEvents timer As New Timer With {.Interval = 50}
 
-    Public Sub New(Optional answer As DialogResult = DialogResult.OK)
+    ''' <summary>With act given, a dialog is handed to it instead of being closed with answer.</summary>
+    Public Sub New(Optional answer As DialogResult = DialogResult.OK, Optional act As Action(Of Form) = Nothing)
         Me.answer = answer
+        Me.act = act
         timer.Start()
     End Sub
 
@@ -30,7 +33,7 @@ Public Class Dialogs
                 Dim fields = f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
                     Where(Function(fi) fi.FieldType Is GetType(String)).Select(Function(fi) CStr(fi.GetValue(f)))
                 Texts.Add(String.Join(" ", f.Controls.Cast(Of Control)().Select(Function(c) c.Text).Concat(fields).Concat({f.Text})))
-                f.DialogResult = answer
+                If act Is Nothing Then f.DialogResult = answer Else act(f)
             End If
         Next
     End Sub
