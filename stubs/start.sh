@@ -14,7 +14,7 @@ cd "$root/$part/src/bin/Debug"
 if [ "${2:-}" = cs1000 ]; then
   socat pty,link=COM1,raw,echo=0 EXEC:"mono $root/stubs/CS1000/bin/Debug/CS1000.exe" &
 else
-  socat pty,link=COM1,raw,echo=0 OPEN:vg_record.txt,creat,append &
+  socat -u pty,link=COM1,raw,echo=0 OPEN:vg_record.txt,creat,append &
 fi
 trap 'kill $! 2>/dev/null || true' EXIT
 sleep 1

@@ -3,7 +3,7 @@ Option Strict On
 
 Imports System.IO.Ports
 
-Module RsCom
+Public Module RsCom
 
     Structure COMMSETTING
         Dim intCommPort As Int16  ' Com1, Com2
@@ -69,6 +69,8 @@ Module RsCom
         If dataReadReady = False Then
             Return 0
         End If
+        ' The reply is taken, so the next call waits for the device's next answer.
+        dataReadReady = False
         While (readPort.BytesToRead > 0)
             strReceiveString += readPort.ReadExisting()
         End While
