@@ -177,10 +177,9 @@ Module Ca200Sample
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         frmForm.Enabled = True
-        ' ShowDialog cannot be called on a form that is already visible, so it is hidden
-        ' first.
-        frmForm.Hide()
-        frmForm.ShowDialog()
+        ' The form shown for setup runs the message loop until it is closed. (Mono's ShowDialog
+        ' disables every open form, this one too once it has been shown, so it is not used.)
+        System.Windows.Forms.Application.Run(frmForm)
 
         Exit Sub
 

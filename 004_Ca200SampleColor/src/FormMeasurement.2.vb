@@ -87,6 +87,8 @@ HandleError:
         ' are shown inside their panels.
         objCaControl.TopLevel = False
         objVGControl.TopLevel = False
+        ' Mono hides a form whose TopLevel is set again, after its panel has shown it already.
+        objCaControl.Show() : objVGControl.Show()
 
         PicGraph.Visible = True
         picAnalog.Visible = True

@@ -206,7 +206,8 @@ Partial Friend Class FormMeasurement
         StopMsr()
     End Sub
 
-    Private Sub FormMeasurement_Activated(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated
+    ' Shown as well: Mono raises Activated only through a window manager.
+    Private Sub FormMeasurement_Activated(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles Me.Activated, Me.Shown
         If bDoneLoading Then
             ' Only the first activation after loading resets the entries. Later activations keep
             ' what the user entered.
