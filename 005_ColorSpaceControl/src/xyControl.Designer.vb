@@ -123,7 +123,7 @@ Partial Class xyControl
         'xyControl
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.Color.White
         Me.ClientSize = New System.Drawing.Size(xyControl.XYSIZEX, xyControl.XYSIZEY)
         Me.ContextMenuStrip = Me.ContextMenuStrip1

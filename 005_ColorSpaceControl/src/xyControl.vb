@@ -1,8 +1,8 @@
 Option Explicit On
 ''' <summary>
-''' Draws the diagram with CreateGraphics calls, which are not kept. Every Refresh must therefore be
-''' followed by drawing the grid, boundary and curve again. Measured points are separate PictureBox
-''' markers on XyPanel.
+''' Draws the diagram with CreateGraphics calls, which are not kept. Every Refresh, and every paint
+''' of the form or XyPanel (xyControl_Paint), must therefore be followed by drawing the grid,
+''' boundary and curve again. Measured points are separate PictureBox markers on XyPanel.
 ''' </summary>
 Public Class xyControl
 
@@ -1227,6 +1227,18 @@ ErrTrap1:
         ' loaded is set only after the first refresh, so reDraw does nothing before then.
         Call GraphRefresh()
         loaded = True
+    End Sub
+
+    Private Sub xyControl_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint, XyPanel.Paint
+        ' A paint wipes what was drawn on that control: the labels on the form, everything on
+        ' XyPanel. Under Mono, Refresh paints XyPanel only after GraphRefresh has drawn, and any
+        ' part uncovered later (a menu closing, a marker hidden) is painted again.
+        If Not loaded Then Exit Sub
+        Call MemoriSet()
+        If sender Is XyPanel Then
+            Call BateiSet()
+            Call KokutaiSet()
+        End If
     End Sub
 
     Public Sub reDraw()
