@@ -47,8 +47,13 @@ Public Class VGControl
         ' The device is put on the remembered timing before the dialog opens. Afterwards the
         ' timing is read back, because the dialog may have changed it.
         Call VgMain.SetTiming(iInitTiming)
+        ' Mono disables the open forms for a modal dialog and enables them again only on its
+        ' FormClosed; frmCom hides itself instead, so Mono leaves the owner disabled. The forms
+        ' enabled before the dialog are enabled again after it.
+        Dim enabledForms As List(Of Form) = Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Enabled).ToList()
         'ComForm表示
         frmComInst.ShowDialog()
+        enabledForms.ForEach(Sub(f) f.Enabled = True)
         '任意の設定したらComForm閉じる
         iInitTiming = VgMain.GetTiming()
 
