@@ -641,7 +641,8 @@ Partial Class FormMeasurement
 		'2019SL-003 -----------------------------------------------------------------end
 		Me.grdDataList.Location = New System.Drawing.Point(12, 294)
 		Me.grdDataList.Name = "grdDataList"
-		Me.grdDataList.RowTemplate.Height = 15
+		' 18, not 15: Mono draws no cell text in a row lower than its font (MS UI Gothic stands in as DejaVu Sans).
+		Me.grdDataList.RowTemplate.Height = 18
 		Me.grdDataList.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
 		Me.grdDataList.Size = New System.Drawing.Size(460, 95)
 		Me.grdDataList.TabIndex = 61
