@@ -249,11 +249,9 @@ Module Ca200Sample
         form.Tag = "END"
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         form.Enabled = True
-		' ShowDialog cannot be called on a form that is already visible, so the form shown for
-		' setup is hidden first.
-		form.Hide()
-
-        form.ShowDialog()
+        ' The form shown for setup runs the message loop until it is closed. (Mono's ShowDialog
+        ' disables every open form, this one too once it has been shown, so it is not used.)
+        System.Windows.Forms.Application.Run(form)
 
         Exit Sub
 

@@ -417,7 +417,7 @@ Partial Class FormGamma
         Me.grdDataList.DefaultCellStyle = DataGridViewCellStyle14
         Me.grdDataList.Location = New System.Drawing.Point(13, 269)
         Me.grdDataList.Name = "grdDataList"
-        Me.grdDataList.RowTemplate.Height = 16
+        Me.grdDataList.RowTemplate.Height = 19
         Me.grdDataList.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.grdDataList.Size = New System.Drawing.Size(456, 90)
         Me.grdDataList.TabIndex = 43

@@ -14,6 +14,9 @@ Public Class FormWinPtn
         Me.Text = "Pattern"
         Me.BackColor = System.Drawing.Color.White
         Me.ClientSize = New System.Drawing.Size(320, 240)
+        'Top right of the screen, clear of the main form
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
+        Me.Location = New System.Drawing.Point(System.Windows.Forms.Screen.PrimaryScreen.WorkingArea.Right - Me.Width, 0)
     End Sub
 
     'Fill the window with the colour (0-255 per channel)
