@@ -127,7 +127,7 @@ Module Ca200Sample
         ' &H80 is the same value as HIGH_PRIORITY_CLASS.
         SetPriorityClass(GetCurrentProcess(), &H80)
 
-        ' Shown modelessly only for setup, then hidden and reopened below with ShowDialog.
+        ' Shown modelessly only for setup, then hidden and reopened below with Application.Run.
         objForm.Show()
         objForm.InitVGControl()     'contrast
         objForm.objVGControl.Pattern = Pattern.Color     'contrast
@@ -161,8 +161,9 @@ Module Ca200Sample
         objForm.Enabled = True
         objForm.Hide()
 
-        ' Blocks until the window is closed, after which Main returns and the program ends.
-        objForm.ShowDialog()
+        ' Blocks until the window is closed, after which Main returns and the program ends. Not
+        ' ShowDialog: under Mono it disables every open form, this one too after the Show above.
+        System.Windows.Forms.Application.Run(objForm)
 
 
         Exit Sub

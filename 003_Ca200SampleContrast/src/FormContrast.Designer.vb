@@ -732,7 +732,8 @@ Partial Class FormContrast
         Me.grdDataList.Name = "grdDataList"
         DataGridViewCellStyle1.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
         Me.grdDataList.RowsDefaultCellStyle = DataGridViewCellStyle1
-        Me.grdDataList.RowTemplate.Height = 17
+        ' 18, not 17: Mono draws no text in a row lower than its font needs.
+        Me.grdDataList.RowTemplate.Height = 18
         Me.grdDataList.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.grdDataList.Size = New System.Drawing.Size(457, 102)
         Me.grdDataList.TabIndex = 54

@@ -13,6 +13,7 @@ Partial Friend Class FormContrast
 
     Public WithEvents objCaControl As CaControl.CaControl 'Application.StartupPath + "\CaControl.dll"
     Public WithEvents objVGControl As VGControl.VGControl 'Application.StartupPath + "\VGControl.dll"
+    Public WithEvents xyControl1 As ColorSpaceControl.xyControl
 
 
 	'xy chart
@@ -406,8 +407,9 @@ errCalzero:
 
 	''' <summary>
 	''' Each activation rereads the display mode and runs GridInit, which also clears the xy chart.
+	''' Shown as well: Mono raises Activated only through a window manager.
 	''' </summary>
-	Private Sub FormContrast_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+	Private Sub FormContrast_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
 		lDisplayMode = objCa.DisplayMode
 		Call GridInit()
 	End Sub
@@ -433,6 +435,11 @@ errCalzero:
         xyControl1 = New ColorSpaceControl.xyControl
         xyControl1.TopLevel = False
         objCaControl.TopLevel = False
+        ' Mono hides a form whose TopLevel is set again, after its panel has shown it already.
+        objCaControl.Show()
+        ' The hidden panel gets its window first, as Windows gives it when the chart is shown into
+        ' it; under Mono the chart would otherwise open as a window of its own over the form.
+        XyPanel.Handle.ToString()
 
         XyPanel.Controls.Add(xyControl1)
 
