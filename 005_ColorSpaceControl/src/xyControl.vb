@@ -90,6 +90,7 @@ Public Class xyControl
 
     Dim ResizeDisable As Short
     Dim loaded As Boolean
+    Dim refreshing As Boolean
     Dim linX(8) As lineStruct
     Dim linY(8) As lineStruct
     ''' <summary>
@@ -957,7 +958,9 @@ ErrTrap1:
         ' Same redraw rule as GraphRefresh. endI is then capped at limit, and each index from
         ' startI to endI goes through SetDataGraph as NewIndex.
         If forceRedraw OrElse (fastToggle = False AndAlso fastGraph = False) Then
+            refreshing = True
             Me.Refresh()
+            refreshing = False
 
             fastGraph = False
             Call OutCheck()
@@ -983,7 +986,9 @@ ErrTrap1:
             ' Refresh repaints the form and panel and wipes everything drawn earlier through
             ' CreateGraphics. It must come before the grid, boundary and blackbody curve are drawn
             ' again, or it would erase them.
+            refreshing = True
             Me.Refresh()
+            refreshing = False
 
             ' Clearing fastGraph makes MemoriSet draw its labels. Unless fastToggle is set, it
             ' also sends SetDataGraph down the all-markers path for this pass.
@@ -1230,14 +1235,26 @@ ErrTrap1:
     End Sub
 
     Private Sub xyControl_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint, XyPanel.Paint
-        ' A paint wipes what was drawn on that control: the labels on the form, everything on
+        ' A paint wipes what was drawn on that control: the labels on the form, the rest on
         ' XyPanel. Under Mono, Refresh paints XyPanel only after GraphRefresh has drawn, and any
-        ' part uncovered later (a menu closing, a marker hidden) is painted again.
-        If Not loaded Then Exit Sub
-        Call MemoriSet()
-        If sender Is XyPanel Then
+        ' part uncovered later (a menu closing, a marker hidden) is painted again. Paints inside
+        ' GraphRefresh's own Refresh are left to it; a form paint redraws the labels and has
+        ' XyPanel painted again, so the grid stays under the boundary and curve. After a
+        ' right-click the drawing moves to its new centre, as a reDraw would.
+        If Not loaded OrElse refreshing Then Exit Sub
+        If forceRedraw Then
+            Call GraphRefresh()
+        ElseIf sender Is XyPanel Then
+            Dim fast As Boolean = fastGraph
+            ' MemoriSet skips the form's labels in fast mode; they are not wiped here.
+            fastGraph = True
+            Call MemoriSet()
+            fastGraph = fast
             Call BateiSet()
             Call KokutaiSet()
+        Else
+            Call MemoriSet()
+            XyPanel.Invalidate()
         End If
     End Sub
 
