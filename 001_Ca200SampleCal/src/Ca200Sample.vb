@@ -231,15 +231,16 @@ Module Ca200Sample
 		CaCal.Tag = "END"
 
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-		' ShowDialog cannot be called on a form that is already visible, so the form is hidden
-		' first.
+		' Hidden first, as for ShowDialog; Application.Run below shows it again.
 		CaCal.Hide()
 
 		CaCal.Enabled = True
-		' The initialized flag is cleared before setup and set only here, just before the modal
+		' The initialized flag is cleared before setup and set only here, just before the message
 		' loop.
 		CaCal.setFormInitialized(True)
-        CaCal.ShowDialog()
+        ' Runs the message loop until the form closes. Not ShowDialog: under Mono it disables every
+        ' open form, this one too once it has been shown.
+        System.Windows.Forms.Application.Run(CaCal)
 
         Exit Sub
 BARMAIN_ERROR: 

@@ -583,7 +583,7 @@ Partial Class FormCaCal
         Me.Command1.Location = New System.Drawing.Point(6, 351)
         Me.Command1.Name = "Command1"
         Me.Command1.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.Command1.Size = New System.Drawing.Size(60, 18)
+        Me.Command1.Size = New System.Drawing.Size(60, 19)
         Me.Command1.TabIndex = 44
         Me.Command1.Text = "Msr"
         Me.Command1.UseVisualStyleBackColor = False
@@ -607,7 +607,7 @@ Partial Class FormCaCal
         DataGridViewCellStyle6.BackColor = System.Drawing.Color.White
         Me.grdDataList.RowsDefaultCellStyle = DataGridViewCellStyle6
         Me.grdDataList.RowTemplate.DefaultCellStyle.BackColor = System.Drawing.Color.White
-        Me.grdDataList.RowTemplate.Height = 17
+        Me.grdDataList.RowTemplate.Height = 19
         Me.grdDataList.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.grdDataList.Size = New System.Drawing.Size(426, 171)
         Me.grdDataList.TabIndex = 55
