@@ -61,8 +61,8 @@ Partial Friend Class FormMeasurement
                         SetGraphData()
                         ' In fast color mode nothing was plotted during the run, so the stored
                         ' points go to the graph before exiting.
-                        For i_Multi = 1 To ListNo - 1
-                            xyControl1.SetXYData(i_Multi, typMeasurementData(i_Multi).ssx, typMeasurementData(i_Multi).ssy)
+                        For i_Multi = 0 To ListNo - 1
+                            xyControl1.SetXYData(i_Multi + 1, typMeasurementData(i_Multi).ssx, typMeasurementData(i_Multi).ssy)
                         Next i_Multi
                         AnalogDisplay.AnalogBarDisp(RefData, Me)
                     Else
@@ -127,8 +127,8 @@ Partial Friend Class FormMeasurement
                     ListNo = ListNo - 1
                     SetSingleDataAfter()
                     SetGraphData()
-                    For i_Multi = 1 To ListNo - 1
-                        xyControl1.SetXYData(i_Multi, typMeasurementData(i_Multi).ssx, typMeasurementData(i_Multi).ssy)
+                    For i_Multi = 0 To ListNo - 1
+                        xyControl1.SetXYData(i_Multi + 1, typMeasurementData(i_Multi).ssx, typMeasurementData(i_Multi).ssy)
                     Next i_Multi
                     AnalogDisplay.AnalogBarDisp(RefData, Me)
                 Else
@@ -149,8 +149,8 @@ Partial Friend Class FormMeasurement
                                 If _OptionFast_1.Checked = True AndAlso SelectDataName = "COLOR" Then
                                     SetSingleDataAfter()
                                     SetGraphData()
-                                    For i_Multi = 1 To ListNo - 1
-                                        xyControl1.SetXYData(i_Multi, typMeasurementData(i_Multi).ssx, typMeasurementData(i_Multi).ssy)
+                                    For i_Multi = 0 To ListNo - 1
+                                        xyControl1.SetXYData(i_Multi + 1, typMeasurementData(i_Multi).ssx, typMeasurementData(i_Multi).ssy)
                                     Next i_Multi
                                     AnalogDisplay.AnalogBarDisp(RefData, Me)
                                 Else
@@ -178,13 +178,13 @@ Partial Friend Class FormMeasurement
             'Measurement End
             dFinishTime = Microsoft.VisualBasic.DateAndTime.Timer
 
-            If ListNo - 1 = 0 Then
+            If ListNo = 0 Then
                 s = 0
             Else
-                ' s is seconds per reading, and the message shows 1/s. Example: ListNo 11 means 10
+                ' s is seconds per reading, and the message shows 1/s. Example: ListNo 10 means 10
                 ' readings; over 5.0 s, s = 1 / (10 / 5) = 0.5, shown as 2.0 times per second. The
                 ' elapsed time includes the start delay and all intervals.
-                s = 1 / ((ListNo - 1) / (dFinishTime - dStartTime))
+                s = 1 / (ListNo / (dFinishTime - dStartTime))
             End If
             MsgBox("Measurement Finish! " & (dFinishTime - dStartTime).ToString("0.000") & " (Sec.)" & Chr(13) & (1 / s).ToString("0.0") & "( Times/Sec. )", MsgBoxStyle.OkOnly, "Measure")
 
