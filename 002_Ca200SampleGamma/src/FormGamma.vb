@@ -589,7 +589,8 @@ ErrHand:
         xyControl1.LimitUpdate(False)
 	End Sub
 
-    Private Sub FormGamma_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
+    ' Shown as well: Mono raises Activated only through a window manager.
+    Private Sub FormGamma_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
         ' The form can be activated many times, but the reference labels and buttons are set up
         ' only on the first.
         If bActivated Then Exit Sub
