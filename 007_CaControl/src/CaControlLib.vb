@@ -645,7 +645,12 @@ Err:
             frmCaSetting.SetInitialized(True)
             frmCaSetting.Tag = "NOT END"
             frmCaSetting.ComboMemoryIDVal.Enabled = True
+            ' Mono disables the open forms for a modal dialog and enables them again only on its
+            ' FormClosed; this dialog hides itself instead, so the forms enabled before it are
+            ' enabled again after it.
+            Dim enabledForms As List(Of Form) = Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Enabled).ToList()
             frmCaSetting.ShowDialog()
+            enabledForms.ForEach(Sub(f) f.Enabled = True)
             ' The dialog marks confirmation by setting CommandSet.Tag to "TRUE". Any other value
             ' discards the edits and nothing is sent.
             If frmCaSetting.CommandSet.Tag = "TRUE" Then

@@ -11,6 +11,7 @@ Public Class CaControlTests
     Private ReadOnly dataHome As String = Path.Combine(Path.GetTempPath(), "catest" & Guid.NewGuid().ToString("N"))
     Private ReadOnly readings As String = Path.Combine(dataHome, "readings.txt")
     Private ReadOnly ca As CA200SRVRLib.Ca
+    Private ReadOnly hostForm As New Form
 
     Public Sub New()
         Directory.CreateDirectory(dataHome)
@@ -23,6 +24,7 @@ Public Class CaControlTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        hostForm.Dispose()
         Directory.Delete(dataHome, True)
     End Sub
 
@@ -34,9 +36,8 @@ Public Class CaControlTests
 
     Private Function Hosted() As CaControl
         Dim host As New CaControlWrapper
-        Dim form As New Form
-        form.Controls.Add(host)
-        form.Show()
+        hostForm.Controls.Add(host)
+        hostForm.Show()
         Dim panel = host.cacontrolobj
         panel.Ca = ca
         panel.Probe = ca.SingleProbe
@@ -104,6 +105,7 @@ Public Class CaControlTests
         Assert.Equal(7, ca.DisplayMode)
         Assert.Equal(4, ca.Memory.ChannelNO)
         Assert.Equal(1, updates)
+        Assert.True(hostForm.Enabled AndAlso panel.Enabled)
     End Sub
 
     <Fact>
