@@ -75,7 +75,7 @@ Me.Label1.Text = "VG Data:"
 'VGControl
 '
 Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
 Me.ClientSize = New System.Drawing.Size(178, 43)
 Me.Controls.Add(Me.CommandEdit)
 Me.Controls.Add(Me.ComboTimingData)

@@ -70,7 +70,7 @@ Partial Class CaControl
         'CaControl
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(195, 59)
         Me.ControlBox = False
         Me.Controls.Add(Me.CommandCaSetting)
