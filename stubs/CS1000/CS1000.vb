@@ -10,7 +10,7 @@
 ' is not empty and does not start with # is one reading "X Y Z"; each MES takes the next line and
 ' wraps at the end. Lv is Y; x, y, u', v', T and duv are computed from X Y Z; Le is taken as the
 ' radiance of 555 nm light of that luminance (Lv / 683), as no spectrum is known. Without a readings
-' file it answers nothing, like an instrument that is switched off.
+' file it ends at once, and socat with it, so the port is gone as when no instrument is attached.
 Module CS1000
     Const MeasuringTime As Double = 1.0
 
