@@ -311,6 +311,7 @@ Public Class CalTests
             Sub(f)
                 Click(f, "CommandCaSetting")
                 Assert.Equal("99||0|0|Jalnevo 93K|0.2831|0.2971|100.0000", Row(f, 99))
+                Assert.True(f.Enabled)
             End Sub,
             Sub(d)
                 If d.Name <> "FormCaSetting" Then d.DialogResult = DialogResult.OK : Exit Sub
