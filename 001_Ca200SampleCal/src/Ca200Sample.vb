@@ -231,7 +231,7 @@ Module Ca200Sample
 		CaCal.Tag = "END"
 
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-		' Hidden first, as for ShowDialog; Application.Run below shows it again.
+		' Hidden here; Application.Run below shows it again.
 		CaCal.Hide()
 
 		CaCal.Enabled = True
