@@ -220,17 +220,15 @@ Public Class ContrastTests
     <Fact>
     Public Sub U5_SaveWritesTheCsv()
         Dim csv = Path.Combine(dir, "u5.csv")
-        Dim typed = False
         Run(Contrast3x3(), Sub(f)
                                Measure(f, True, True)
+                               ' Mono's dialog would open in the folder it last used, gone with its test.
+                               DirectCast(Member(f, "_cmdDiagSave"), SaveFileDialog).InitialDirectory = dir
                                Find(Of Button)(f, "CommandSave").PerformClick()
                            End Sub,
             act:=Sub(d)
                      If d.Text <> "Save As" Then d.DialogResult = DialogResult.OK : Exit Sub
-                     If typed Then Exit Sub
-                     typed = True
-                     d.Controls.OfType(Of ComboBox)().Single(Function(c) c.Text = "").Text = csv
-                     ' Clicked after this tick, so a message the dialog might show is answered too.
+                     d.Controls.OfType(Of ComboBox)().Single(Function(c) c.Text = "" OrElse c.Text = "u5").Text = "u5"
                      d.BeginInvoke(New Action(AddressOf d.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Save").PerformClick))
                  End Sub)
         Dim lines = File.ReadAllLines(csv)
