@@ -217,21 +217,26 @@ Public Class ContrastTests
                            End Sub)
     End Sub
 
+    ''' <summary>Clicks Save... with the dialog in dir (Mono's would open in the folder it last used).</summary>
+    Private Sub ClickSave(f As Form)
+        DirectCast(Member(f, "_cmdDiagSave"), SaveFileDialog).InitialDirectory = dir
+        Find(Of Button)(f, "CommandSave").PerformClick()
+    End Sub
+
+    ''' <summary>Types "u5" into the save dialog and clicks Save after this tick; message boxes get OK.</summary>
+    Private Shared Sub SaveAsU5(d As Form)
+        If d.Text <> "Save As" Then d.DialogResult = DialogResult.OK : Exit Sub
+        d.Controls.OfType(Of ComboBox)().Single(Function(c) c.Text = "" OrElse c.Text = "u5").Text = "u5"
+        d.BeginInvoke(New Action(AddressOf d.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Save").PerformClick))
+    End Sub
+
     <Fact>
     Public Sub U5_SaveWritesTheCsv()
-        Dim csv = Path.Combine(dir, "u5.csv")
         Run(Contrast3x3(), Sub(f)
                                Measure(f, True, True)
-                               ' Mono's dialog would open in the folder it last used, gone with its test.
-                               DirectCast(Member(f, "_cmdDiagSave"), SaveFileDialog).InitialDirectory = dir
-                               Find(Of Button)(f, "CommandSave").PerformClick()
-                           End Sub,
-            act:=Sub(d)
-                     If d.Text <> "Save As" Then d.DialogResult = DialogResult.OK : Exit Sub
-                     d.Controls.OfType(Of ComboBox)().Single(Function(c) c.Text = "" OrElse c.Text = "u5").Text = "u5"
-                     d.BeginInvoke(New Action(AddressOf d.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Save").PerformClick))
-                 End Sub)
-        Dim lines = File.ReadAllLines(csv)
+                               ClickSave(f)
+                           End Sub, act:=AddressOf SaveAsU5)
+        Dim lines = File.ReadAllLines(Path.Combine(dir, "u5.csv"))
         Assert.Equal(31, lines.Length)
         Assert.Equal({"Contrast3x3", "No.,X,Y,Z,x,y,Lv,ud,vd,T,duv,Date,Time"}, lines.Take(2))
         Assert.StartsWith("001,190.10,200.00,217.80,0.3127,0.3290,200.0,0.1978,0.4683,", lines(2))
@@ -244,6 +249,25 @@ Public Class ContrastTests
                       "Contrast Average,Contrast Min,Contrast Max,Contrast Uniformity", "904.26,683.33,1010.00,32.3%"}, lines.Skip(21).Take(6))
         Assert.Equal("Temp Average,Temp Min,Temp Max,Temp Uniformity", lines(27))
         Assert.Equal({"""du'v' Max""", """" & DuvMax().ToString("0.0000") & """"}, lines.Skip(29))
+    End Sub
+
+    ''' <summary>Where "," is the decimal separator, ";" separates the fields.</summary>
+    <Fact>
+    Public Sub SaveSeparatesWithSemicolonsWhereTheDecimalSeparatorIsAComma()
+        Dim kept = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("de-DE")
+        Try
+            Run(Contrast3x3(), Sub(f)
+                                   Measure(f, True, False)
+                                   ClickSave(f)
+                               End Sub, act:=AddressOf SaveAsU5)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = kept
+        End Try
+        Dim lines = File.ReadAllLines(Path.Combine(dir, "u5.csv"))
+        Assert.Equal({"Uniformity3x3", "No.;X;Y;Z;x;y;Lv;ud;vd;T;duv;Date;Time"}, lines.Take(2))
+        Assert.StartsWith("001;190,10;200,00;217,80;0,3127;", lines(2))
+        Assert.Equal("White Average;White Min;White Max;White Uniformity", lines(11))
     End Sub
 
     <Fact>
