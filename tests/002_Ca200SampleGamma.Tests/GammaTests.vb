@@ -1,0 +1,384 @@
+Imports System.Globalization
+Imports System.IO
+Imports System.Reflection
+Imports Ca200Sample_Gamma
+Imports Xunit
+
+''' <summary>
+''' One run of the program as its Main starts it, shared by the job tests (the diagram takes
+''' seconds to load under Mono, and each sweep redraws it): Main runs with the instrument stand-in
+''' reading the sweeps written here, and a timer hands the running FormGamma to the jobs in turn,
+''' each keeping what its test checks, then disposes it (closing it would End the process). The
+''' SerialPort stand-in opens "COM1" in the working directory as a file, so an empty file there
+''' records what is sent to the pattern generator. VgMain reads PgFile.txt from
+''' Application.StartupPath (the runner's folder): the shipped file is put there and the folder
+''' left as it was found.
+''' </summary>
+Public Class GammaRun
+    Implements IDisposable
+
+    Private Shared ReadOnly program As Type = Type.GetType("Ca200Sample_Gamma.Ca200Sample, Ca200SampleGamma", True)
+    ''' <summary>Primaries X Y Z at full level and the gammas of red, green, blue and white.</summary>
+    Private Shared ReadOnly prim As Double()() = {New Double() {41.24, 21.26, 1.93}, New Double() {35.76, 71.52, 11.92}, New Double() {18.05, 7.22, 95.05}, New Double() {95.05, 100, 108.9}}
+    Private Shared ReadOnly gam As Double() = {1.8, 2.2, 2.6, 2.4}
+
+    Public ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "t002" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly pgFile As String = Path.Combine(Application.StartupPath, "PgFile.txt")
+    Private ReadOnly pgKept As Byte()
+    Public Failure As Exception
+    ''' <summary>What each job left, by name; Sent(job) is what the generator had received after it.</summary>
+    Public ReadOnly Seen As New Dictionary(Of String, Object)
+    Public ReadOnly Sent As New Dictionary(Of String, String())
+    Public ReadOnly Texts As New Dictionary(Of String, String)
+    Public ReadOnly PatternColours As New List(Of Color)
+
+    ''' <summary>The reading of colour c (0 R, 1 G, 2 B, 3 W) at a video level: X Y Z.</summary>
+    Public Shared Function Reading(c As Integer, level As Integer) As Double()
+        Return Enumerable.Range(0, 3).Select(Function(i) Math.Round(prim(c)(i) * (level / 255) ^ gam(c) + prim(3)(i) / 1000, 4)).ToArray()
+    End Function
+
+    ''' <summary>The levels a sweep of the given steps takes per colour: 0, 256/steps, ... and 255.</summary>
+    Public Shared Function Levels(steps As Integer) As Integer()
+        Return Enumerable.Range(0, steps).Select(Function(j) (256 \ steps) * j).Concat(If(steps = 256, {}, {255})).ToArray()
+    End Function
+
+    Private Shared Function Sweep(steps As Integer) As IEnumerable(Of String)
+        Return Enumerable.Range(0, 4).SelectMany(Function(c) Levels(steps).Select(
+            Function(l) String.Join(" ", Reading(c, l).Select(Function(v) v.ToString(CultureInfo.InvariantCulture)))))
+    End Function
+
+    Public Shared Function Find(Of T As Control)(owner As Control, name As String) As T
+        Return DirectCast(owner.Controls.Find(name, True).Single(), T)
+    End Function
+
+    Public Shared Function Field(owner As Object, name As String) As Object
+        Dim isType = TypeOf owner Is Type
+        Dim ty = If(isType, DirectCast(owner, Type), owner.GetType())
+        Return ty.GetField(name, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Static Or BindingFlags.Instance).GetValue(If(isType, Nothing, owner))
+    End Function
+
+    Private Shared Sub Invoke(f As FormGamma, handler As String, ParamArray args As Object())
+        GetType(FormGamma).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, args)
+    End Sub
+
+    ''' <summary>Whether diagram point i of xyControl is shown, and its x.</summary>
+    Private Shared Function Point(f As FormGamma, i As Integer) As Tuple(Of Boolean, Single)
+        Dim p = DirectCast(Field(f.xyControl1, "Data"), Array).GetValue(i)
+        Return Tuple.Create(CBool(Field(p, "bVisibleFlag")), CSng(Field(p, "xx")))
+    End Function
+
+    Private Function Commands() As String()
+        Using s As New FileStream(Path.Combine(Dir, "COM1"), FileMode.Open, FileAccess.Read, FileShare.ReadWrite), r As New StreamReader(s)
+            Return r.ReadToEnd().Split({vbCr}, StringSplitOptions.RemoveEmptyEntries)
+        End Using
+    End Function
+
+    ''' <summary>Starts a sweep of the given steps with no wait between readings.</summary>
+    Private Shared Sub Measure(f As FormGamma, steps As Integer)
+        Find(Of RadioButton)(f, "Option" & steps).Checked = True
+        f.TextIntervalSec.Text = "0"
+        f.CommandMeasure.PerformClick()
+    End Sub
+
+    Private Shared Function Grid(f As FormGamma) As String()()
+        Dim g = Find(Of DataGridView)(f, "grdDataList")
+        Return Enumerable.Range(0, 140).Select(Function(r) Enumerable.Range(0, 13).Select(Function(c) CStr(g.Item(c, r).Value)).ToArray()).ToArray()
+    End Function
+
+    Public Sub New()
+        Directory.CreateDirectory(Dir)
+        Dim oldDir = Environment.CurrentDirectory
+        Environment.CurrentDirectory = Dir
+        If File.Exists(pgFile) Then pgKept = File.ReadAllBytes(pgFile)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PgFile.txt"), pgFile, True)
+        ' One reading for "0 Cal", then the sweeps in the order the jobs take them (the pattern
+        ' sweep stops after the first green reading).
+        File.WriteAllLines("r.txt", {"1 1 1"}.Concat(Sweep(16)).Concat(Sweep(16).Take(18)).Concat(Sweep(32)))
+        Environment.SetEnvironmentVariable("CA200_READINGS", Path.Combine(Dir, "r.txt"))
+        File.WriteAllText("COM1", "")
+        Dim job As String = "G1"
+        Dim stopper As New Timer With {.Interval = 20}
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim f = Application.OpenForms.OfType(Of FormGamma)().FirstOrDefault(Function(x) x.Visible AndAlso x.Enabled AndAlso CStr(x.Tag) = "END")
+                               If f Is Nothing Then Exit Sub
+                               t.Stop()
+                               AddHandler stopper.Tick, Sub()
+                                                            If Grid(f)(9)(1) Is Nothing Then Exit Sub
+                                                            stopper.Stop()
+                                                            f.CommandStop.PerformClick()
+                                                        End Sub
+                               Try
+                                   Jobs(f, Sub(name)
+                                               Sent(job) = Commands()
+                                               job = name
+                                           End Sub)
+                               Catch ex As Exception
+                                   Failure = ex
+                               End Try
+                               f.Dispose()
+                           End Sub
+        Dim dialogs As Dialogs = Nothing, saved As Boolean
+        Dim answer = Sub(g As Form)
+                         ' A message box's text holds its button, message and caption.
+                         Dim message = String.Join(" ", dialogs.Texts.Last().Replace("Ca200SampleGamma", "").Split({" "c}, StringSplitOptions.RemoveEmptyEntries).Skip(1))
+                         If g.Text <> "Save As" Then Texts(job) = If(Texts.ContainsKey(job), Texts(job) & " | ", "") & message
+                         Dim pattern = Application.OpenForms.OfType(Of FormWinPtn)().SingleOrDefault()
+                         If job = "G4" AndAlso pattern IsNot Nothing Then PatternColours.Add(pattern.BackColor)
+                         ' The pattern sweep is stopped at green, after its red and green have been seen.
+                         If job = "G4" AndAlso message = "Green Measure!" Then Invoke(Application.OpenForms.OfType(Of FormGamma)().Single(), "CommandStop_Click", Nothing, EventArgs.Empty)
+                         If job = "Stop" AndAlso g.Text <> "Save As" Then stopper.Start()
+                         If g.Text <> "Save As" Then g.DialogResult = DialogResult.OK : Exit Sub
+                         ' Answered once: the dialog may still be up at the next tick.
+                         If saved Then Exit Sub
+                         saved = True
+                         Dim all = Descendants(g)
+                         all.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.Text = "").Text = Path.Combine(Dir, "gamma.txt")
+                         all.OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick()
+                     End Sub
+        dialogs = New Dialogs(DialogResult.OK, answer)
+        Using dialogs
+            t.Start()
+            Try
+                program.GetMethod("Main").Invoke(Nothing, Nothing)
+            Catch ex As Exception
+                Failure = ex
+            End Try
+            t.Dispose()
+            stopper.Dispose()
+            For Each p In Application.OpenForms.OfType(Of FormWinPtn)().ToList()
+                p.Close()
+            Next
+        End Using
+        Environment.CurrentDirectory = oldDir
+    End Sub
+
+    Private Shared Function Descendants(c As Control) As List(Of Control)
+        Dim list As New List(Of Control)
+        For Each k As Control In c.Controls
+            list.Add(k)
+            list.AddRange(Descendants(k))
+        Next
+        Return list
+    End Function
+
+    ''' <summary>The jobs in turn on the running form; next names the job that follows.</summary>
+    Private Sub Jobs(f As FormGamma, [next] As Action(Of String))
+        Seen("G1") = {Find(Of Control)(f, "ccpanel").Visible, Find(Of Control)(f, "vgpanel").Visible,
+                      Find(Of ColorSpaceControl.ColorSpaceControlWrapper)(f, "cscpanel").xycontrolobj Is f.xyControl1,
+                      Find(Of CaControl.CaControlWrapper)(f, "ccpanel").cacontrolobj Is f.objCaControl}
+        Seen("G1 ref") = f._LabelRefData_0.Text & " " & f._LabelRefData_1.Text & " " & f._LabelRefData_2.Text
+        [next]("G2")
+        Dim ca = DirectCast(Field(program, "objCa"), CA200SRVRLib.Ca)
+        ca.Measure()
+        f.Command0Cal.PerformClick()
+        Try
+            Seen("G2") = ca.SingleProbe.Lv
+        Catch ex As Exception
+            Seen("G2") = ex.Message
+        End Try
+        [next]("G7")
+        Dim results As New List(Of String)
+        For Each entry In {"600", "", "601"}
+            f.TextIntervalSec.Text = entry
+            Invoke(f, "TextIntervalSec_Leave", f.TextIntervalSec, EventArgs.Empty)
+            results.Add(f.TextIntervalSec.Text)
+        Next
+        Seen("G7") = results.ToArray()
+        [next]("K2")
+        ca.SetLvxyCalData(3, 0.3F, 0.31F, 120)
+        DirectCast(Field(f.objCaControl, "Update_RenamedEvent"), [Delegate]).DynamicInvoke(f.objCaControl, EventArgs.Empty)
+        Seen("K2") = f._LabelRefData_0.Text & " " & f._LabelRefData_1.Text & " " & f._LabelRefData_2.Text
+        [next]("G3")
+        Measure(f, 16)
+        Seen("G3 grid") = Grid(f)
+        Seen("G3 points") = Enumerable.Range(0, 70).Select(Function(i) Point(f, i)).ToArray()
+        Seen("G3 gamma") = {"sRedGamma", "sGreenGamma", "sBlueGamma", "sWhiteGamma"}.Select(Function(n) DirectCast(DirectCast(Field(f, n), Single()).Clone(), Single())).ToArray()
+        Seen("G3 graph") = DirectCast(Field(f, "Mydata"), Single(,)).Clone()
+        Seen("G3 state") = {Find(Of Control)(f, "picGraph").Visible, f.xyControl1.Visible, f.CommandMeasure.Enabled, f.CommandStop.Enabled}
+        [next]("G5")
+        ' Mono's dialog opens in the folder it last showed, which need not exist.
+        f.cmdDiagSave.InitialDirectory = Dir
+        f.CommandSave.PerformClick()
+        [next]("G6")
+        Dim views As New List(Of String)
+        For i = 1 To 4
+            Find(Of Button)(f, "DownBtn").PerformClick()
+            views.Add(f._LabelData_0.Text & f._LabelDataVal_0.Text)
+        Next
+        Find(Of Button)(f, "UpBtn").PerformClick()
+        views.Add(f._LabelData_0.Text)
+        Seen("G6 views") = views.ToArray()
+        Find(Of Button)(f, "ChangeBtnUp").PerformClick()
+        Seen("G6 toggle") = {f.xyControl1.Visible, Find(Of Control)(f, "picGraph").Visible}
+        ' Pressed on row 2 and released on row 4.
+        Dim g = Find(Of DataGridView)(f, "grdDataList")
+        For Each ev In {"Down", "Up"}
+            Invoke(f, "grdDataList_CellMouse" & ev, g, New DataGridViewCellMouseEventArgs(1, If(ev = "Down", 2, 4), 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
+        Next
+        Seen("G6 rows") = g.SelectedRows.Cast(Of DataGridViewRow)().Select(Function(r) r.Index).OrderBy(Function(i) i).ToArray()
+        Seen("G6 points") = Enumerable.Range(2, 5).Select(Function(i) Point(f, i).Item1).ToArray()
+        Find(Of Button)(f, "ChangeBtnDown").PerformClick()
+        Seen("G6 toggle back") = {f.xyControl1.Visible, Find(Of Control)(f, "picGraph").Visible}
+        [next]("G4")
+        f.cmdWin.PerformClick()
+        Seen("G4 open") = {Application.OpenForms.OfType(Of FormWinPtn)().Single().Visible, CBool(Field(program, "FormVisibleFlg"))}
+        Measure(f, 16)
+        Application.OpenForms.OfType(Of FormWinPtn)().Single().Close()
+        Seen("G4 closed") = CBool(Field(program, "FormVisibleFlg"))
+        [next]("Stop")
+        Measure(f, 32)
+        Seen("Stop grid") = Grid(f)
+        Seen("Stop state") = {f.CommandMeasure.Enabled, f.CommandStop.Enabled, f.cmdWin.Enabled}
+        [next]("End")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If pgKept Is Nothing Then File.Delete(pgFile) Else File.WriteAllBytes(pgFile, pgKept)
+        Directory.Delete(Dir, True)
+    End Sub
+End Class
+
+Public Class GammaTests
+    Implements IClassFixture(Of GammaRun)
+
+    Private ReadOnly run As GammaRun
+
+    Public Sub New(run As GammaRun)
+        Me.run = run
+        If run.Failure IsNot Nothing Then Throw New Exception(run.Failure.Message, run.Failure)
+    End Sub
+
+    Private Function Levels(job As String) As String()
+        Return run.Sent(job).Where(Function(s) s.StartsWith("GVIDEOLEVEL")).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub G1_StartShowsThePanelsAndTheDiagram()
+        Assert.Equal({True, True, True, True}, run.Seen("G1"))
+        Assert.Equal("0.3127 0.329 100", run.Seen("G1 ref"))
+        Assert.Equal("0-Cal", run.Texts("G1"))
+        Assert.Equal({"PATTERN,1,50,50,20,20", "GVIDEOLEVEL,255,255,255", "GRAPHIC", "RED,ON", "GREEN,ON", "BLUE,ON"}, run.Sent("G1").Skip(18))
+    End Sub
+
+    <Fact>
+    Public Sub G2_ZeroCalClearsTheProbesReading()
+        Assert.Contains("No measurement data", CStr(run.Seen("G2")))
+        Assert.False(run.Texts.ContainsKey("G2"))
+    End Sub
+
+    <Fact>
+    Public Sub G3_SweepOf16StepsFillsGridDiagramAndGammaCurves()
+        Assert.Equal("Red Measure! | Green Measure! | Blue Measure! | White Measure!", run.Texts("G3"))
+        ' White is set once more before its sweep.
+        Dim expected = {"{0},0,0", "0,{0},0", "0,0,{0}", "255,255,255", "{0},{0},{0}"}.SelectMany(Function(p) If(p.StartsWith("2"), {"GVIDEOLEVEL," & p}, GammaRun.Levels(16).Select(Function(l) "GVIDEOLEVEL," & String.Format(p, l))))
+        Assert.Equal(expected, Levels("G3").Skip(Levels("K2").Length + 1))
+        Dim grid = DirectCast(run.Seen("G3 grid"), String()())
+        Assert.Equal({"2", GammaRun.Reading(0, 16)(0).ToString("0.00")}, grid(1).Take(2))
+        Assert.Equal("100.1", grid(67)(6))
+        Assert.Null(grid(68)(1))
+        Dim points = DirectCast(run.Seen("G3 points"), Tuple(Of Boolean, Single)())
+        Assert.Equal(CSng(grid(20)(4)), points(21).Item2, 3)
+        Assert.Equal(Enumerable.Range(0, 70).Select(Function(i) i >= 1 AndAlso i <= 68), points.Select(Function(p) p.Item1))
+        ' Red keeps X, green Y, blue Z and white Y, each over its reading at 255; the graph plots them.
+        Dim gamma = DirectCast(run.Seen("G3 gamma"), Single()())
+        Dim graph = DirectCast(run.Seen("G3 graph"), Single(,))
+        For c = 0 To 3
+            Dim k = If(c = 3, 1, c)
+            For j = 0 To 16
+                Assert.Equal(GammaRun.Reading(c, GammaRun.Levels(16)(j))(k) / GammaRun.Reading(c, 255)(k), gamma(c)(j), 4)
+                Assert.Equal(gamma(c)(j), graph(j + 1, c + 1))
+            Next
+        Next
+        Assert.Equal({True, False, True, False}, run.Seen("G3 state"))
+    End Sub
+
+    <Fact>
+    Public Sub G3_StopEndsA32StepSweepPartWay()
+        Dim grid = DirectCast(run.Seen("Stop grid"), String()())
+        Dim rows = grid.TakeWhile(Function(r) r(1) IsNot Nothing).Count()
+        Assert.InRange(rows, 10, 32)
+        Assert.Equal("Red Measure!", run.Texts("Stop"))
+        Assert.Equal(GammaRun.Levels(32).Take(rows).Select(Function(l) "GVIDEOLEVEL," & l & ",0,0"), Levels("Stop").Skip(Levels("G4").Length + 1))
+        Assert.Equal({True, False, True}, run.Seen("Stop state"))
+    End Sub
+
+    <Fact>
+    Public Sub G4_PatternWindowIsColouredInsteadOfTheGenerator()
+        Assert.Equal({True, True}, run.Seen("G4 open"))
+        Assert.Equal({Color.FromArgb(255, 0, 0), Color.FromArgb(0, 255, 0)}, run.PatternColours)
+        Assert.Equal(Levels("G6").Length, Levels("G4").Length)
+        Assert.False(CBool(run.Seen("G4 closed")))
+    End Sub
+
+    <Fact>
+    Public Sub G5_SaveWritesTheReadingsAndTheGammaTable()
+        Dim lines = File.ReadAllLines(Path.Combine(run.Dir, "gamma.csv"))
+        Dim grid = DirectCast(run.Seen("G3 grid"), String()())
+        Assert.Equal(1 + 1 + 68 + 1 + 17, lines.Length)
+        Assert.Equal({"Gamma", "No.,X,Y,Z,x,y,Lv,ud,vd,T,duv,Date,Time"}, lines.Take(2))
+        For r = 0 To 67
+            Assert.Equal((r + 1).ToString("000") & "," & String.Join(",", grid(r).Skip(1)), lines(2 + r))
+        Next
+        Assert.Equal("No.,Red,Green,Blue,White", lines(70))
+        Dim gamma = DirectCast(run.Seen("G3 gamma"), Single()())
+        Assert.Equal("008," & String.Join(",", gamma.Select(Function(g) g(8).ToString())), lines(79))
+        Assert.Equal("016,1,1,1,1", lines(87))
+    End Sub
+
+    <Fact>
+    Public Sub G6_ViewsCycleToggleAndMarkTheSelectedRows()
+        Assert.Equal({"T:06506", "ud:0.1978", "X:95.15", "x:0.3127", "X:"}, run.Seen("G6 views"))
+        Assert.Equal({True, False}, run.Seen("G6 toggle"))
+        Assert.Equal({2, 3, 4}, run.Seen("G6 rows"))
+        ' Rows 2 to 4 are points 3 to 5 on the diagram; only they stay shown.
+        Assert.Equal({False, True, True, True, False}, run.Seen("G6 points"))
+        Assert.Equal({False, True}, run.Seen("G6 toggle back"))
+    End Sub
+
+    <Fact>
+    Public Sub G7_IntervalOutside0To600IsRefused()
+        Assert.Equal({"600", "", "0"}, run.Seen("G7"))
+        Assert.Equal("Interval Second 0-600", run.Texts("G7"))
+    End Sub
+
+    <Fact>
+    Public Sub K2_CaSettingsUpdateReachesTheForm()
+        Assert.Equal("0.3 0.31 120", run.Seen("K2"))
+    End Sub
+End Class
+
+Public Class GammaRuleTests
+    <Fact>
+    Public Sub IntervalKeysTakeOnlyUpToThreeDigits()
+        Using f As New FormGamma
+            Dim press = Function(text As String, key As Char)
+                            f.TextIntervalSec.Text = text
+                            Dim e As New KeyPressEventArgs(key)
+                            GetType(FormGamma).GetMethod("TextIntervalSec_KeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f.TextIntervalSec, e})
+                            Return e.Handled
+                        End Function
+            Assert.False(press("12", "3"c))
+            Assert.True(press("123", "4"c))
+            Assert.False(press("123", ChrW(8)))
+            Assert.True(press("1", "a"c))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CsvDelimiterIsSemicolonWhereTheDecimalSeparatorIsAComma()
+        Dim kept = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Using f As New FormGamma
+                Dim delimiter = Function(culture As String)
+                                    Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(culture)
+                                    Return GetType(FormGamma).GetMethod("getCsvDelimiter", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)
+                                End Function
+                Assert.Equal(";", delimiter("de-DE"))
+                Assert.Equal(",", delimiter("en-US"))
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = kept
+        End Try
+    End Sub
+End Class
