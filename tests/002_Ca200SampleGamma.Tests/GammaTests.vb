@@ -5,14 +5,11 @@ Imports Ca200Sample_Gamma
 Imports Xunit
 
 ''' <summary>
-''' One run of the program as its Main starts it, shared by the job tests (the diagram takes
-''' seconds to load under Mono, and each sweep redraws it): Main runs with the instrument stand-in
-''' reading the sweeps written here, and a timer hands the running FormGamma to the jobs in turn,
-''' each keeping what its test checks, then disposes it (closing it would End the process). The
-''' SerialPort stand-in opens "COM1" in the working directory as a file, so an empty file there
-''' records what is sent to the pattern generator. VgMain reads PgFile.txt from
-''' Application.StartupPath (the runner's folder): the shipped file is put there and the folder
-''' left as it was found.
+''' One run of Main shared by the job tests (the diagram loads and redraws slowly under Mono):
+''' the stand-in reads the sweeps written here, a timer hands the running FormGamma to the jobs
+''' in turn, each keeping what its test checks, then disposes it (closing it would End the
+''' process). An empty "COM1" file records what the generator is sent; VgMain's PgFile.txt is put
+''' in Application.StartupPath (the runner's folder) and the folder left as it was.
 ''' </summary>
 Public Class GammaRun
     Implements IDisposable
