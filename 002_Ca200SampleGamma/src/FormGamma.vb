@@ -1056,7 +1056,7 @@ ExceptionFailControl:
         lSetHeight = 225
 
         'Rectangle 
-        picGraph.CreateGraphics.DrawRectangle(MyHPen(3), xStart, yStart, lSetWidth, lSetHeight)
+        grafo.DrawRectangle(MyHPen(3), xStart, yStart, lSetWidth, lSetHeight)
 
 
         '----
@@ -1084,7 +1084,7 @@ ExceptionFailControl:
             yStart = 12
             xWidth = CInt((lMargin + lGraphWidth / 16 * i) / twipstoPixX)
             yHeight = 239
-            picGraph.CreateGraphics.DrawLine(MyHPen(3), xStart, yStart, xWidth, yHeight)
+            grafo.DrawLine(MyHPen(3), xStart, yStart, xWidth, yHeight)
         Next
 
 
@@ -1097,7 +1097,7 @@ ExceptionFailControl:
             xWidth = CInt((lGraphWidth + lMargin) / twipstoPixX)
             yHeight = CInt((50 + 90 * i) / 4)
 
-            picGraph.CreateGraphics.DrawLine(MyHPen(3), xStart, yStart, xWidth, yHeight)
+            grafo.DrawLine(MyHPen(3), xStart, yStart, xWidth, yHeight)
 
         Next
 
@@ -1135,7 +1135,7 @@ ExceptionFailControl:
             yStart = CInt(ClampSingleData(Y2L))
             xWidth = CInt(ClampSingleData(X1))
             yHeight = CInt(ClampSingleData(Y2R))
-            picGraph.CreateGraphics.DrawLine(MyHPen(j), xStart, yStart, xWidth, yHeight)
+            grafo.DrawLine(MyHPen(j), xStart, yStart, xWidth, yHeight)
 
             xStart = xWidth
             yStart = yHeight
@@ -1146,7 +1146,7 @@ ExceptionFailControl:
                 xWidth = CInt(ClampSingleData(X1))
                 yHeight = CInt(ClampSingleData(Y2R))
 
-                picGraph.CreateGraphics.DrawLine(MyHPen(j), xStart, yStart, xWidth, yHeight)
+                grafo.DrawLine(MyHPen(j), xStart, yStart, xWidth, yHeight)
 
 
                 xStart = xWidth
@@ -1166,10 +1166,10 @@ ExceptionFailControl:
         xWidth = 59
         yStart = 6
         yHeight = 6
-        picGraph.CreateGraphics.DrawLine(MyHPen(0), xStart, yStart, xWidth, yHeight)
-        picGraph.CreateGraphics.DrawLine(MyHPen(1), 88, 6, 118, 6)
-        picGraph.CreateGraphics.DrawLine(MyHPen(2), 147, 6, 176, 6)
-        picGraph.CreateGraphics.DrawLine(MyHPen(3), 206, 6, 235, 6)
+        grafo.DrawLine(MyHPen(0), xStart, yStart, xWidth, yHeight)
+        grafo.DrawLine(MyHPen(1), 88, 6, 118, 6)
+        grafo.DrawLine(MyHPen(2), 147, 6, 176, 6)
+        grafo.DrawLine(MyHPen(3), 206, 6, 235, 6)
 
         'Chnge legend into defined variable 
         x = 20.588236! 'legend 
