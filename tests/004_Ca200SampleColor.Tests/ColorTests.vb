@@ -128,6 +128,8 @@ Public Class ColorTests
     ''' <summary>Save... with the file dialog answered by the given path; returns the file's lines.</summary>
     Private Function Save(name As String) As String()
         Dim file = Path.Combine(dir, name)
+        ' Mono's file dialog opens in the folder it used last, which an earlier test has deleted.
+        DirectCast(Fm("cmdDiagSave"), SaveFileDialog).InitialDirectory = dir
         Using d As New Dialogs(act:=Sub(dlg)
                                         Dim all = dlg.Controls.Cast(Of Control)().SelectMany(Function(c) c.Controls.Cast(Of Control)().Concat({c}))
                                         all.Last(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.Text = "").Text = file
