@@ -39,36 +39,7 @@ Public Class CalTests
         File.WriteAllText("r.txt", readings)
         Environment.SetEnvironmentVariable("CA200_READINGS", Path.Combine(dir, "r.txt"))
         Program.GetField("HasMsrData").SetValue(Nothing, False) ' as in a new process
-        Dim failure As Exception = Nothing
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               Dim f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Name = "FormCaCal" AndAlso x.Visible AndAlso x.Enabled)
-                               If f Is Nothing Then Exit Sub
-                               t.Stop()
-                               Try
-                                   job(f)
-                               Catch ex As Exception
-                                   failure = ex
-                               End Try
-                               f.Close()
-                           End Sub
-        Using d As New Dialogs(DialogResult.OK, act)
-            t.Start()
-            Program.GetMethod("Main").Invoke(Nothing, Nothing)
-            t.Dispose()
-            If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
-            Return d.Texts
-        End Using
-    End Function
-
-    Private Shared Function Find(Of T As Control)(owner As Control, name As String) As T
-        Return DirectCast(owner.Controls.Find(name, True).Single(), T)
-    End Function
-
-    ''' <summary>A field of the form, or of the module when owner is its type.</summary>
-    Private Shared Function Member(owner As Object, name As String) As Object
-        Dim t = If(TypeOf owner Is Type, DirectCast(owner, Type), owner.GetType())
-        Return t.GetField(name, Flags).GetValue(If(TypeOf owner Is Type, Nothing, owner))
+        Return RunMain(Program, "FormCaCal", job, act:=act)
     End Function
 
     Private Shared Function Memory() As Object

@@ -44,24 +44,14 @@ Public Class GammaRun
             Function(l) String.Join(" ", Reading(c, l).Select(Function(v) v.ToString(CultureInfo.InvariantCulture)))))
     End Function
 
-    Public Shared Function Find(Of T As Control)(owner As Control, name As String) As T
-        Return DirectCast(owner.Controls.Find(name, True).Single(), T)
-    End Function
-
-    Public Shared Function Field(owner As Object, name As String) As Object
-        Dim isType = TypeOf owner Is Type
-        Dim ty = If(isType, DirectCast(owner, Type), owner.GetType())
-        Return ty.GetField(name, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Static Or BindingFlags.Instance).GetValue(If(isType, Nothing, owner))
-    End Function
-
     Private Shared Sub Invoke(f As FormGamma, handler As String, ParamArray args As Object())
         GetType(FormGamma).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, args)
     End Sub
 
     ''' <summary>Whether diagram point i of xyControl is shown, and its x.</summary>
     Private Shared Function Point(f As FormGamma, i As Integer) As Tuple(Of Boolean, Single)
-        Dim p = DirectCast(Field(f.xyControl1, "Data"), Array).GetValue(i)
-        Return Tuple.Create(CBool(Field(p, "bVisibleFlag")), CSng(Field(p, "xx")))
+        Dim p = DirectCast(Member(f.xyControl1, "Data"), Array).GetValue(i)
+        Return Tuple.Create(CBool(Member(p, "bVisibleFlag")), CSng(Member(p, "xx")))
     End Function
 
     Private Function Commands() As String()
@@ -166,7 +156,7 @@ Public Class GammaRun
                       Find(Of CaControl.CaControlWrapper)(f, "ccpanel").cacontrolobj Is f.objCaControl}
         Seen("G1 ref") = f._LabelRefData_0.Text & " " & f._LabelRefData_1.Text & " " & f._LabelRefData_2.Text
         [next]("G2")
-        Dim ca = DirectCast(Field(program, "objCa"), CA200SRVRLib.Ca)
+        Dim ca = DirectCast(Member(program, "objCa"), CA200SRVRLib.Ca)
         ca.Measure()
         f.Command0Cal.PerformClick()
         Try
@@ -184,14 +174,14 @@ Public Class GammaRun
         Seen("G7") = results.ToArray()
         [next]("K2")
         ca.SetLvxyCalData(3, 0.3F, 0.31F, 120)
-        DirectCast(Field(f.objCaControl, "Update_RenamedEvent"), [Delegate]).DynamicInvoke(f.objCaControl, EventArgs.Empty)
+        DirectCast(Member(f.objCaControl, "Update_RenamedEvent"), [Delegate]).DynamicInvoke(f.objCaControl, EventArgs.Empty)
         Seen("K2") = f._LabelRefData_0.Text & " " & f._LabelRefData_1.Text & " " & f._LabelRefData_2.Text
         [next]("G3")
         Measure(f, 16)
         Seen("G3 grid") = Grid(f)
         Seen("G3 points") = Enumerable.Range(0, 70).Select(Function(i) Point(f, i)).ToArray()
-        Seen("G3 gamma") = {"sRedGamma", "sGreenGamma", "sBlueGamma", "sWhiteGamma"}.Select(Function(n) DirectCast(DirectCast(Field(f, n), Single()).Clone(), Single())).ToArray()
-        Seen("G3 graph") = DirectCast(Field(f, "Mydata"), Single(,)).Clone()
+        Seen("G3 gamma") = {"sRedGamma", "sGreenGamma", "sBlueGamma", "sWhiteGamma"}.Select(Function(n) DirectCast(DirectCast(Member(f, n), Single()).Clone(), Single())).ToArray()
+        Seen("G3 graph") = DirectCast(Member(f, "Mydata"), Single(,)).Clone()
         Seen("G3 state") = {Find(Of Control)(f, "picGraph").Visible, f.xyControl1.Visible, f.CommandMeasure.Enabled, f.CommandStop.Enabled}
         [next]("G5")
         ' Mono's dialog opens in the folder it last showed, which need not exist.
@@ -219,10 +209,10 @@ Public Class GammaRun
         Seen("G6 toggle back") = {f.xyControl1.Visible, Find(Of Control)(f, "picGraph").Visible}
         [next]("G4")
         f.cmdWin.PerformClick()
-        Seen("G4 open") = {Application.OpenForms.OfType(Of FormWinPtn)().Single().Visible, CBool(Field(program, "FormVisibleFlg"))}
+        Seen("G4 open") = {Application.OpenForms.OfType(Of FormWinPtn)().Single().Visible, CBool(Member(program, "FormVisibleFlg"))}
         Measure(f, 16)
         Application.OpenForms.OfType(Of FormWinPtn)().Single().Close()
-        Seen("G4 closed") = CBool(Field(program, "FormVisibleFlg"))
+        Seen("G4 closed") = CBool(Member(program, "FormVisibleFlg"))
         [next]("Stop")
         Measure(f, 32)
         Seen("Stop grid") = Grid(f)

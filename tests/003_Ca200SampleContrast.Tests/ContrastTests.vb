@@ -42,44 +42,12 @@ Public Class ContrastTests
         File.WriteAllText("r.txt", readings)
         Environment.SetEnvironmentVariable("CA200_READINGS", Path.Combine(dir, "r.txt"))
         If withPort Then File.WriteAllText("COM1", "")
-        Dim failure As Exception = Nothing
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               Dim f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Name = "FormContrast" AndAlso x.Visible AndAlso x.Enabled)
-                               If f Is Nothing Then Exit Sub
-                               t.Stop()
-                               Try
-                                   job(f)
-                               Catch ex As Exception
-                                   failure = ex
-                               End Try
-                               f.Close()
-                           End Sub
-        Using d As New Dialogs(answer, act)
-            t.Start()
-            program.GetMethod("Main").Invoke(Nothing, Nothing)
-            t.Dispose()
-            If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
-            Return d.Texts
-        End Using
-    End Function
-
-    Private Shared Function Find(Of T As Control)(owner As Control, name As String) As T
-        Return DirectCast(owner.Controls.Find(name, True).Single(), T)
-    End Function
-
-    ''' <summary>A field of the form, or of the module when owner is its type.</summary>
-    Private Shared Function Member(owner As Object, name As String) As Object
-        Dim flags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
-        Dim t = If(TypeOf owner Is Type, DirectCast(owner, Type), owner.GetType())
-        Return t.GetField(name, flags).GetValue(If(TypeOf owner Is Type, Nothing, owner))
+        Return RunMain(program, "FormContrast", job, answer, act)
     End Function
 
     ''' <summary>The commands the generator stand-in received, or those after the first skip.</summary>
     Private Function Sent(Optional skip As Integer = 0) As String()
-        Using s As New FileStream(Path.Combine(dir, "COM1"), FileMode.Open, FileAccess.Read, FileShare.ReadWrite), r As New StreamReader(s)
-            Return r.ReadToEnd().Split({vbCr}, StringSplitOptions.RemoveEmptyEntries).Skip(skip).ToArray()
-        End Using
+        Return Recorded(Path.Combine(dir, "COM1"), skip)
     End Function
 
     ''' <summary>The point prompts among the message texts, e.g. "Location( 2, 1)".</summary>

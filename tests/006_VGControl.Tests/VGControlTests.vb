@@ -55,9 +55,7 @@ Public Class VGControlTests
 
     ''' <summary>The commands recorded so far, or those after the first <paramref name="skip"/>.</summary>
     Private Function Sent(Optional skip As Integer = 0) As String()
-        Using s As New FileStream(Path.Combine(dir, "COM1"), FileMode.Open, FileAccess.Read, FileShare.ReadWrite), r As New StreamReader(s)
-            Return r.ReadToEnd().Split({vbCr}, StringSplitOptions.RemoveEmptyEntries).Skip(skip).ToArray()
-        End Using
+        Return Recorded(Path.Combine(dir, "COM1"), skip)
     End Function
 
     Private Shared Function FormField(owner As Object, name As String) As Form

@@ -45,10 +45,6 @@ Public Class CaControlTests
         Return panel
     End Function
 
-    Private Shared Function Find(Of T As Control)(owner As Control, name As String) As T
-        Return DirectCast(owner.Controls.Find(name, True).Single(), T)
-    End Function
-
     ''' <summary>The data row Save writes, split into fields.</summary>
     Private Function SavedRow() As String()
         Return File.ReadAllLines(IniPath)(1).Split(","c)
