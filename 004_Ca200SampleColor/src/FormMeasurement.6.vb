@@ -92,6 +92,7 @@ Partial Friend Class FormMeasurement
         Select Case ListNo
             ' A negative ListNo means there is no data, so nothing is drawn.
             Case Is < 0     'no Data
+                cgraphics.Dispose()
                 Exit Sub
 
             Case Else
@@ -103,7 +104,7 @@ Partial Friend Class FormMeasurement
 
                 ' DrawRectangle takes a width and a height, so xp2 and yp2 act as sizes here, not
                 ' as the far corner.
-                PicGraph.CreateGraphics().DrawRectangle(BackGroundPen, xp, yp, xp2, yp2)
+                cgraphics.DrawRectangle(BackGroundPen, xp, yp, xp2, yp2)
 
                 'Set 10 data each Graph
                 If ListNo <= 50 Then
@@ -437,6 +438,9 @@ Partial Friend Class FormMeasurement
             If xyControl1.Visible = True Then
                 xyControl1.Visible = False
                 cscpanel.Hide()
+                ' Mono paints PicGraph for the hide after this handler, which wiped the graph:
+                ' let that paint come first.
+                Application.DoEvents()
                 SetGraphData()
             Else
                 xyControl1.Visible = True
