@@ -83,7 +83,7 @@ Partial Class FrmSquaSet
         Me.cmdOk.Location = New System.Drawing.Point(197, 246)
         Me.cmdOk.Name = "cmdOk"
         Me.cmdOk.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.cmdOk.Size = New System.Drawing.Size(73, 17)
+        Me.cmdOk.Size = New System.Drawing.Size(73, 20)
         Me.cmdOk.TabIndex = 24
         Me.cmdOk.Text = "OK"
         Me.cmdOk.UseVisualStyleBackColor = False
@@ -96,7 +96,7 @@ Partial Class FrmSquaSet
         Me.cmdCancel.Location = New System.Drawing.Point(121, 246)
         Me.cmdCancel.Name = "cmdCancel"
         Me.cmdCancel.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.cmdCancel.Size = New System.Drawing.Size(73, 17)
+        Me.cmdCancel.Size = New System.Drawing.Size(73, 20)
         Me.cmdCancel.TabIndex = 23
         Me.cmdCancel.Text = "Cancel"
         Me.cmdCancel.UseVisualStyleBackColor = False
@@ -109,7 +109,7 @@ Partial Class FrmSquaSet
         Me.cmdSet.Location = New System.Drawing.Point(45, 246)
         Me.cmdSet.Name = "cmdSet"
         Me.cmdSet.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.cmdSet.Size = New System.Drawing.Size(73, 17)
+        Me.cmdSet.Size = New System.Drawing.Size(73, 20)
         Me.cmdSet.TabIndex = 22
         Me.cmdSet.Text = "Set"
         Me.cmdSet.UseVisualStyleBackColor = False

@@ -481,7 +481,7 @@ Partial Class frmPGset
         Me.cmdSet.Location = New System.Drawing.Point(276, 216)
         Me.cmdSet.Name = "cmdSet"
         Me.cmdSet.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.cmdSet.Size = New System.Drawing.Size(57, 17)
+        Me.cmdSet.Size = New System.Drawing.Size(57, 20)
         Me.cmdSet.TabIndex = 43
         Me.cmdSet.Text = "Set"
         Me.cmdSet.UseVisualStyleBackColor = False
@@ -510,7 +510,7 @@ Partial Class frmPGset
         Me.cmdCancel.Location = New System.Drawing.Point(404, 216)
         Me.cmdCancel.Name = "cmdCancel"
         Me.cmdCancel.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.cmdCancel.Size = New System.Drawing.Size(65, 17)
+        Me.cmdCancel.Size = New System.Drawing.Size(65, 20)
         Me.cmdCancel.TabIndex = 42
         Me.cmdCancel.Text = "Cancel"
         Me.cmdCancel.UseVisualStyleBackColor = False
@@ -523,7 +523,7 @@ Partial Class frmPGset
         Me.cmdOK.Location = New System.Drawing.Point(336, 216)
         Me.cmdOK.Name = "cmdOK"
         Me.cmdOK.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me.cmdOK.Size = New System.Drawing.Size(65, 17)
+        Me.cmdOK.Size = New System.Drawing.Size(65, 20)
         Me.cmdOK.TabIndex = 41
         Me.cmdOK.Text = "OK"
         Me.cmdOK.UseVisualStyleBackColor = False
