@@ -1289,8 +1289,10 @@ ExceptionFail:
         '
         Call GridInit()
 
-        xyControl1.Visible = True
+        ' The panel is shown first, so that the diagram form is put in it before it gets a window
+        ' of its own (under Mono that window stayed behind the diagram).
         cscpanel.Show()
+        xyControl1.Visible = True
 
         Call xyControl1.LimitUpdate(False)
         Call xyControl1.reDraw()
@@ -1953,9 +1955,10 @@ ExceptionFail:
             picGraph.Visible = True 'show 
             Call SetGraphData()
         Else
+            ' Panel first, as in MeasureGamma.
+            cscpanel.Show()
             Me.xyControl1.Visible = True
             picGraph.Visible = False
-            cscpanel.Show()
         End If
 
     End Sub

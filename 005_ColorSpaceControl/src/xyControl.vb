@@ -255,6 +255,7 @@ Public Class xyControl
         Dim py0 As Single
         Dim py1 As Single
         Dim BateiPen As New System.Drawing.Pen(System.Drawing.Brushes.Black)
+        Dim GP As System.Drawing.Graphics
 
         BateiPen.Color = System.Drawing.Color.FromArgb(CInt(R), CInt(G), CInt(B))
 
@@ -262,9 +263,11 @@ Public Class xyControl
         py0 = ValToZahyoY(Sy0)
         px1 = ValToZahyoX(Sx1)
         py1 = ValToZahyoY(Sy1)
-        XyPanel.CreateGraphics.DrawLine(BateiPen, px0, py0, px1, py1)
+        GP = XyPanel.CreateGraphics()
+        GP.DrawLine(BateiPen, px0, py0, px1, py1)
         Sx0 = Sx1
         Sy0 = Sy1
+        GP.Dispose()
         BateiPen.Dispose()
     End Sub
 
@@ -468,6 +471,7 @@ Public Class xyControl
         Dim py0 As Single
         Dim py1 As Single
         Dim KokutaiPen As New System.Drawing.Pen(System.Drawing.Brushes.Black)
+        Dim GP As System.Drawing.Graphics = XyPanel.CreateGraphics()
 
         KokutaiPen.Color = System.Drawing.Color.FromArgb(CInt(R), CInt(G), CInt(B))
         On Error GoTo ErrTrap
@@ -477,15 +481,18 @@ Public Class xyControl
         py1 = ValToZahyoY(Sy1)
 
         On Error GoTo ErrTrap1
-        XyPanel.CreateGraphics.DrawLine(KokutaiPen, px0, py0, px1, py1)
+        GP.DrawLine(KokutaiPen, px0, py0, px1, py1)
 
+        GP.Dispose()
         KokutaiPen.Dispose()
         Exit Sub
 
 ErrTrap:
         Call KokutaiKisekiSetErrCal(Sx0, Sy0, Sx1, Sy1)
+        GP.Dispose()
         Exit Sub
 ErrTrap1:
+        GP.Dispose()
         KokutaiPen.Dispose()
         Exit Sub
     End Sub
@@ -607,6 +614,7 @@ ErrTrap1:
         '軸のグラフ化
 
         Dim GH As System.Drawing.Graphics
+        Dim GP As System.Drawing.Graphics
         '目盛文字用フォント選択
         Dim objF As System.Drawing.Font
         'フォント書式設定(ブラシのクラス生成)
@@ -616,6 +624,7 @@ ErrTrap1:
         Dim DF As String = ""
 
         GH = Me.CreateGraphics()
+        GP = XyPanel.CreateGraphics()
         objF = New System.Drawing.Font("Arial", 9)
         objS = New System.Drawing.SolidBrush(System.Drawing.Color.Black)
         objFT = New System.Drawing.StringFormat()
@@ -696,7 +705,7 @@ ErrTrap1:
                 linX(mmm).Y1 = zahyoF
                 linX(mmm).Y2 = zahyoF
                 If linX(mmm).Visible = True Then
-                    XyPanel.CreateGraphics.DrawLine(pen, linX(mmm).X1, linX(mmm).Y1, linX(mmm).X2, linX(mmm).Y2)
+                    GP.DrawLine(pen, linX(mmm).X1, linX(mmm).Y1, linX(mmm).X2, linX(mmm).Y2)
                 End If
                 '基本的なラインの処理
                 Dim zzx As Single
@@ -712,7 +721,7 @@ ErrTrap1:
                     linY(mmm).Y1 = 0
                     linY(mmm).Y2 = LV_xyDGyMax * 1000
                     If linY(mmm).Visible = True Then
-                        XyPanel.CreateGraphics.DrawLine(pen, linY(mmm).X1, linY(mmm).Y1, linY(mmm).X2, linY(mmm).Y2)
+                        GP.DrawLine(pen, linY(mmm).X1, linY(mmm).Y1, linY(mmm).X2, linY(mmm).Y2)
                     End If
                 End If
             End If
@@ -847,6 +856,7 @@ ErrTrap1:
         objF.Dispose()
         objS.Dispose()
         GH.Dispose()
+        GP.Dispose()
         pen.Dispose()
 
     End Sub
@@ -980,6 +990,11 @@ ErrTrap1:
     End Sub
 
     Private Sub GraphRefresh()
+        ' Drawing before the handle exists (from the designer's resize, or a call before the
+        ' form is shown) would create it while the form is still top-level. Under Mono, putting
+        ' the form in the wrapper's panel then leaves the old XyPanel window behind the new one,
+        ' with that drawing around a resized panel. Nothing is seen before the handle exists.
+        If Not IsHandleCreated Then Exit Sub
         ' A full redraw happens when a right-click forced it or when neither fast mode is on.
         ' Otherwise only the marker at NewIndex is updated.
         If forceRedraw OrElse (fastToggle = False AndAlso fastGraph = False) Then

@@ -161,6 +161,7 @@ Public Class ColorSpaceControlTests
     <Fact>
     Public Sub ValToZahyoMapsWindowOffsetsToPanelPixels()
         ' 1x: 0..0.85 across the 225-pixel client, y upwards from the bottom edge.
+        SetField("Magnification", 1S)
         Assert.Equal(225.0F, CSng(Run("ValToZahyoX", 0.85F)), 2)
         Assert.Equal(225.0F, CSng(Run("ValToZahyoY", 0.0F)), 2)
         Assert.Equal(0.0F, CSng(Run("ValToZahyoY", 0.85F)), 2)
