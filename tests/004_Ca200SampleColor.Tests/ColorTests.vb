@@ -8,7 +8,8 @@ Imports Xunit
 ''' <summary>
 ''' FormMeasurement as Ca200Sample.Main joins it, on the instrument stand-in reading a readings file
 ''' written to a temporary folder. The program's types are Friend, so they are reached by reflection.
-''' The pattern generator is not set up here, so the VG panel stays offline.
+''' The pattern generator is not set up here, so the VG panel stays offline (VgMain still reads its
+''' PgFile.txt, put in the runner's folder as the program has it beside itself).
 ''' </summary>
 Public Class ColorTests
     Implements IDisposable
@@ -23,6 +24,8 @@ Public Class ColorTests
     Private ReadOnly culture As CultureInfo = Thread.CurrentThread.CurrentCulture
     Private ca As CA200SRVRLib.Ca
     Private f As Form
+    Private ReadOnly pgFile As String = Path.Combine(Application.StartupPath, "PgFile.txt")
+    Private ReadOnly pgKept As Byte()
 
     Public Sub New()
         Directory.CreateDirectory(dir)
@@ -30,11 +33,14 @@ Public Class ColorTests
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", dir)
         File.WriteAllText(Path.Combine(dir, "readings.txt"), Lines)
         Environment.SetEnvironmentVariable("CA200_READINGS", Path.Combine(dir, "readings.txt"))
+        If File.Exists(pgFile) Then pgKept = File.ReadAllBytes(pgFile)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PgFile.txt"), pgFile, True)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Thread.CurrentThread.CurrentCulture = culture
         If f IsNot Nothing Then f.Dispose()
+        If pgKept Is Nothing Then File.Delete(pgFile) Else File.WriteAllBytes(pgFile, pgKept)
         Directory.Delete(dir, True)
     End Sub
 
