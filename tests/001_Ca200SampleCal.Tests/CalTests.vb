@@ -12,7 +12,6 @@ Public Class CalTests
 
     Private Shared ReadOnly Program As Type = Type.GetType("Ca200Sample_Cal.Ca200Sample, Ca200SampleCal", True)
     Private Shared ReadOnly FormType As Type = Type.GetType("Ca200Sample_Cal.FormCaCal, Ca200SampleCal", True)
-    Private Const Flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
     ' X Y Z lines: white D65 at 100 cd/m2, red, green, blue.
     Private Const White As String = "95.05 100 108.9" & vbLf, Red As String = "41.24 21.26 1.93" & vbLf
     Private Const RGBW As String = Red & "35.76 71.52 11.92" & vbLf & "18.05 7.22 95.05" & vbLf & White
@@ -59,8 +58,8 @@ Public Class CalTests
     Private Shared Sub Pick(f As Form, ch As Integer)
         Dim g = Find(Of DataGridView)(f, "grdDataList")
         Dim e As New DataGridViewCellMouseEventArgs(1, ch, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
-        GetType(DataGridView).GetMethod("OnCellMouseDown", Flags).Invoke(g, {e})
-        GetType(DataGridView).GetMethod("OnCellMouseUp", Flags).Invoke(g, {e})
+        GetType(DataGridView).GetMethod("OnCellMouseDown", AnyMember).Invoke(g, {e})
+        GetType(DataGridView).GetMethod("OnCellMouseUp", AnyMember).Invoke(g, {e})
     End Sub
 
     ''' <summary>Types x, y and Lv into the boxes, then moves on with the down arrow, which keeps them.</summary>
@@ -150,7 +149,7 @@ Public Class CalTests
                 Dim box = Find(Of TextBox)(f, "TextCurrentx")
                 Dim press = Function(c As Char)
                                 Dim e As New KeyPressEventArgs(c)
-                                GetType(Control).GetMethod("OnKeyPress", Flags).Invoke(box, {e})
+                                GetType(Control).GetMethod("OnKeyPress", AnyMember).Invoke(box, {e})
                                 Return e.Handled
                             End Function
                 Assert.True(press("a"c))
@@ -235,7 +234,7 @@ Public Class CalTests
                 Find(Of RadioButton)(f, "OptionID").Checked = True
                 Dim id = Find(Of TextBox)(f, "TextID")
                 id.Text = "PANEL A"
-                GetType(Control).GetMethod("OnLeave", Flags).Invoke(id, {EventArgs.Empty})
+                GetType(Control).GetMethod("OnLeave", AnyMember).Invoke(id, {EventArgs.Empty})
                 Click(f, "CommandCal")
                 Assert.Equal("PANEL A", Row(f, 4).Split("|"c)(1))
             End Sub)
@@ -261,7 +260,7 @@ Public Class CalTests
             End Sub,
             Sub(d)
                 ' Mono's file dialog: the name typed into its box, then its Save/Open button.
-                Dim field = Function(n As String) GetType(FileDialog).GetField(n, Flags)
+                Dim field = Function(n As String) GetType(FileDialog).GetField(n, AnyMember)
                 Dim fd = If(form Is Nothing, Nothing, {"cmdDiagSave", "cmdDiagOpen"}.Select(Function(n) FormType.GetProperty(n).GetValue(form)).FirstOrDefault(Function(x) field("form").GetValue(x) Is d))
                 If fd Is Nothing Then d.DialogResult = DialogResult.OK : Exit Sub
                 DirectCast(field("fileNameComboBox").GetValue(fd), ComboBox).Text = "mem.dat"
@@ -296,7 +295,7 @@ Public Class CalTests
     Public Sub UpdateEventFollowsTheInstrumentChannelWithTheCh00Rule()
         Dim texts = Run(White,
             Sub(f)
-                Dim update = FormType.GetMethod("CaControl1_UpdateEvent", Flags)
+                Dim update = FormType.GetMethod("CaControl1_UpdateEvent", AnyMember)
                 Memory().ChannelNO = 0
                 update.Invoke(f, {Nothing, Nothing})
                 Assert.True(Find(Of RadioButton)(f, "OptionRefData").Checked)
@@ -319,10 +318,10 @@ Public Class CalTests
                              Find(Of GroupBox)(f, "FrameCurrentCSData").Text = colour & " Data"
                              For Each b In {("TextCurrentx", x), ("TextCurrenty", y), ("TextCurrentLv", lv)}
                                  Find(Of TextBox)(f, b.Item1).Text = b.Item2
-                                 GetType(Control).GetMethod("OnLeave", Flags).Invoke(Find(Of TextBox)(f, b.Item1), {EventArgs.Empty})
+                                 GetType(Control).GetMethod("OnLeave", AnyMember).Invoke(Find(Of TextBox)(f, b.Item1), {EventArgs.Empty})
                              Next
                          End Sub
-            Dim check = Function() CBool(FormType.GetMethod("SetCalData", Flags).Invoke(f, Nothing))
+            Dim check = Function() CBool(FormType.GetMethod("SetCalData", AnyMember).Invoke(f, Nothing))
             Find(Of RadioButton)(f, "OptionID").Checked = True
             Assert.True(check())
             Find(Of RadioButton)(f, "OptionRefCal").Checked = True

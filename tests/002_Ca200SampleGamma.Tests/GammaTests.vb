@@ -20,8 +20,7 @@ Public Class GammaRun
     Private Shared ReadOnly gam As Double() = {1.8, 2.2, 2.6, 2.4}
 
     Public ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "t002" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly pgFile As String = Path.Combine(Application.StartupPath, "PgFile.txt")
-    Private ReadOnly pgKept As Byte()
+    Private pg As PgFileInRunner
     Public Failure As Exception
     ''' <summary>What each job left, by name; Sent(job) is what the generator had received after it.</summary>
     Public ReadOnly Seen As New Dictionary(Of String, Object)
@@ -76,8 +75,7 @@ Public Class GammaRun
         Directory.CreateDirectory(Dir)
         Dim oldDir = Environment.CurrentDirectory
         Environment.CurrentDirectory = Dir
-        If File.Exists(pgFile) Then pgKept = File.ReadAllBytes(pgFile)
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PgFile.txt"), pgFile, True)
+        pg = New PgFileInRunner
         ' One reading for "0 Cal", then the sweeps in the order the jobs take them (the pattern
         ' sweep stops after the first green reading).
         File.WriteAllLines("r.txt", {"1 1 1"}.Concat(Sweep(16)).Concat(Sweep(16).Take(18)).Concat(Sweep(32)))
@@ -221,7 +219,7 @@ Public Class GammaRun
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If pgKept Is Nothing Then File.Delete(pgFile) Else File.WriteAllBytes(pgFile, pgKept)
+        pg.Dispose()
         Directory.Delete(Dir, True)
     End Sub
 End Class

@@ -17,19 +17,17 @@ Public Class ContrastTests
     Private Shared ReadOnly program As Type = Type.GetType("Ca200Sample_Contrast.Ca200Sample, Ca200SampleContrast", True)
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "t003" & Guid.NewGuid().ToString("N"))
     Private ReadOnly oldDir As String = Environment.CurrentDirectory
-    Private ReadOnly pgFile As String = Path.Combine(Application.StartupPath, "PgFile.txt")
-    Private ReadOnly pgKept As Byte()
+    Private pg As PgFileInRunner
 
     Public Sub New()
         Directory.CreateDirectory(dir)
         Environment.CurrentDirectory = dir
-        If File.Exists(pgFile) Then pgKept = File.ReadAllBytes(pgFile)
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PgFile.txt"), pgFile, True)
+        pg = New PgFileInRunner
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Environment.CurrentDirectory = oldDir
-        If pgKept Is Nothing Then File.Delete(pgFile) Else File.WriteAllBytes(pgFile, pgKept)
+        pg.Dispose()
         Directory.Delete(dir, True)
     End Sub
 
@@ -282,7 +280,7 @@ Public Class ContrastTests
     <Fact>
     Public Sub InitVGControlFailingLeavesOnlyUniformity()
         Dim texts = Run(Xyz(95.05, 100, 108.9), Sub(f)
-                                                    File.Delete(pgFile)
+                                                    File.Delete(pg.FilePath)
                                                     f.GetType().GetMethod("InitVGControl").Invoke(f, Nothing)
                                                     Assert.False(Find(Of CheckBox)(f, "CheckContrast").Enabled)
                                                     Assert.False(Find(Of Control)(f, "vgpanel").Visible)

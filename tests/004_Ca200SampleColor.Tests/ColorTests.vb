@@ -16,7 +16,6 @@ Public Class ColorTests
 
     Private Shared ReadOnly Prog As Assembly = Assembly.Load("Ca200SampleColor")
     Private Shared ReadOnly Mdl As Type = Prog.GetType("Ca200Sample_Color.Ca200Sample")
-    Private Const AnyMember As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
     ' white, red, green, blue: X Y Z FMA% JEITA dB
     Private Const Lines As String = "95.05 100 108.9 3.2 -38.5" & vbLf & "41.24 21.26 1.93 2.1 -41" & vbLf &
                                     "35.76 71.52 11.92 2.8 -39.2" & vbLf & "18.05 7.22 95.05 4.5 -35" & vbLf
@@ -24,8 +23,7 @@ Public Class ColorTests
     Private ReadOnly culture As CultureInfo = Thread.CurrentThread.CurrentCulture
     Private ca As CA200SRVRLib.Ca
     Private f As Form
-    Private ReadOnly pgFile As String = Path.Combine(Application.StartupPath, "PgFile.txt")
-    Private ReadOnly pgKept As Byte()
+    Private pg As PgFileInRunner
 
     Public Sub New()
         Directory.CreateDirectory(dir)
@@ -33,14 +31,13 @@ Public Class ColorTests
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", dir)
         File.WriteAllText(Path.Combine(dir, "readings.txt"), Lines)
         Environment.SetEnvironmentVariable("CA200_READINGS", Path.Combine(dir, "readings.txt"))
-        If File.Exists(pgFile) Then pgKept = File.ReadAllBytes(pgFile)
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PgFile.txt"), pgFile, True)
+        pg = New PgFileInRunner
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Thread.CurrentThread.CurrentCulture = culture
         If f IsNot Nothing Then f.Dispose()
-        If pgKept Is Nothing Then File.Delete(pgFile) Else File.WriteAllBytes(pgFile, pgKept)
+        pg.Dispose()
         Directory.Delete(dir, True)
     End Sub
 

@@ -13,8 +13,7 @@ Public Class VGControlTests
 
     Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "vgtest" & Guid.NewGuid().ToString("N"))
     Private ReadOnly oldDir As String = Environment.CurrentDirectory
-    Private ReadOnly pgFile As String = Path.Combine(Application.StartupPath, "PgFile.txt")
-    Private ReadOnly pgKept As Byte()
+    Private pg As PgFileInRunner
     Private ReadOnly form As New Form
     Private ReadOnly vg As VGControl
     Private Const Timing9 As String = "TIMING,1024x768 70Hz,28,142,134,1024,1328,56475,1,3,29,6,768,806,1,700"
@@ -22,8 +21,7 @@ Public Class VGControlTests
     Public Sub New()
         Directory.CreateDirectory(dir)
         Environment.CurrentDirectory = dir
-        If File.Exists(pgFile) Then pgKept = File.ReadAllBytes(pgFile)
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PgFile.txt"), pgFile, True)
+        pg = New PgFileInRunner
         Dim host As New VGControlWrapper
         form.Controls.Add(host)
         form.Show()
@@ -42,7 +40,7 @@ Public Class VGControlTests
             Next
         End If
         Environment.CurrentDirectory = oldDir
-        If pgKept Is Nothing Then File.Delete(pgFile) Else File.WriteAllBytes(pgFile, pgKept)
+        pg.Dispose()
         Directory.Delete(dir, True)
     End Sub
 
@@ -60,10 +58,6 @@ Public Class VGControlTests
 
     Private Shared Function FormField(owner As Object, name As String) As Form
         Return DirectCast(owner.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(owner), Form)
-    End Function
-
-    Private Shared Function Find(Of T As Control)(owner As Control, name As String) As T
-        Return DirectCast(owner.Controls.Find(name, True).Single(), T)
     End Function
 
     Private ReadOnly handlers As New Dictionary(Of String, Action(Of Form))
@@ -196,7 +190,7 @@ Public Class VGControlTests
         Assert.Equal("6[line]", restored)
         Dim edited = "1024x768 edited,28,142,134,1024,1328,56475,1,3,29,6,768,806,1,700"
         Assert.Equal({Timing9, "TIMING," & edited, "PATTERN,1,50,50,20,20"}, Sent(n))
-        Dim lines = File.ReadAllLines(pgFile)
+        Dim lines = File.ReadAllLines(pg.FilePath)
         Assert.Equal(14, lines.Length)
         Assert.Equal(edited, lines(13))
         Dim combo = Find(Of ComboBox)(vg, "ComboTimingData")

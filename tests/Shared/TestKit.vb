@@ -54,3 +54,22 @@ Public Module TestKit
         End Using
     End Function
 End Module
+
+''' <summary>
+''' The built PgFile.txt, put for one test where VgMain reads it (Application.StartupPath, the
+''' runner's folder); Dispose puts back what was there.
+''' </summary>
+Public Class PgFileInRunner
+    Implements IDisposable
+    Public ReadOnly FilePath As String = Path.Combine(Application.StartupPath, "PgFile.txt")
+    Private ReadOnly kept As Byte()
+
+    Public Sub New()
+        If File.Exists(FilePath) Then kept = File.ReadAllBytes(FilePath)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PgFile.txt"), FilePath, True)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If kept Is Nothing Then File.Delete(FilePath) Else File.WriteAllBytes(FilePath, kept)
+    End Sub
+End Class
