@@ -1,8 +1,9 @@
 Option Explicit On
 ''' <summary>
 ''' Draws the diagram with CreateGraphics calls, which are not kept. Every Refresh, and every paint
-''' of the form or XyPanel (xyControl_Paint), must therefore be followed by drawing the grid,
-''' boundary and curve again. Measured points are separate PictureBox markers on XyPanel.
+''' of the form or XyPanel larger than a marker (xyControl_Paint), must therefore be followed by
+''' drawing the grid, boundary and curve again. Measured points are separate PictureBox markers on
+''' XyPanel.
 ''' </summary>
 Public Class xyControl
 
@@ -1252,11 +1253,15 @@ ErrTrap1:
     Private Sub xyControl_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint, XyPanel.Paint
         ' A paint wipes what was drawn on that control: the labels on the form, the rest on
         ' XyPanel. Under Mono, Refresh paints XyPanel only after GraphRefresh has drawn, and any
-        ' part uncovered later (a menu closing, a marker hidden) is painted again. Paints inside
+        ' part uncovered later (a menu closing, a dialog moved away) is painted again. Paints inside
         ' GraphRefresh's own Refresh are left to it; a form paint redraws the labels and has
         ' XyPanel painted again, so the grid stays under the boundary and curve. After a
         ' right-click the drawing moves to its new centre, as a reDraw would.
         If Not loaded OrElse refreshing Then Exit Sub
+        ' Mono paints XyPanel for the place of each marker shown, hidden or moved, one paint each;
+        ' a whole redraw for each made a refresh slow as the square of the markers. Such a paint
+        ' is left as it is.
+        If sender Is XyPanel AndAlso e.ClipRectangle.Width <= imgMeasOK(0).Width AndAlso e.ClipRectangle.Height <= imgMeasOK(0).Height Then Exit Sub
         If forceRedraw Then
             Call GraphRefresh()
         ElseIf sender Is XyPanel Then
