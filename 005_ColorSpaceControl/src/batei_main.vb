@@ -2373,10 +2373,10 @@ L1:
     End Function
 
     ''' <summary>
-    ''' Clips the line through (X0, Y0) and (X1, Y1) against the drawing rectangle. It returns 0
-    ''' when nothing should be drawn, and then leaves the four arguments unchanged. It returns 1
-    ''' after overwriting the four ByRef arguments with the new ends. Callers must pass variables
-    ''' they are willing to have replaced.
+    ''' Clips the line through (X0, Y0) and (X1, Y1) against the drawing rectangle, the client area
+    ''' of objxyControl's XyPanel. It returns 0 when nothing should be drawn, and then leaves the
+    ''' four arguments unchanged. It returns 1 after overwriting the four ByRef arguments with the
+    ''' new ends. Callers must pass variables they are willing to have replaced.
     ''' </summary>
     Public Function LineErrRoutine00(ByRef X0 As Single, ByRef Y0 As Single, ByRef X1 As Single, ByRef Y1 As Single) As Short
 
@@ -2392,7 +2392,7 @@ L1:
         Dim XStore(2) As Single, YStore(2) As Single
         Dim XStoreSub(4) As Single, YStoreSub(4) As Single
 
-        TmpCtrl = New Control
+        TmpCtrl = objxyControl.XyPanel
 
         With TmpCtrl
             TmpLeft = .ClientRectangle.Left

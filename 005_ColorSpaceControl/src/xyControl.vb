@@ -873,6 +873,8 @@ ErrTrap1:
             lPosa = New labelPos
         Next
 
+        ' The diagram whose XyPanel batei_main's LineErrRoutine00 clips against.
+        objxyControl = Me
         Magnification = 1
         ' While ResizeDisable is 1, the Resize handler returns at once.
         ResizeDisable = 1

@@ -159,6 +159,19 @@ Public Class ColorSpaceControlTests
     End Sub
 
     <Fact>
+    Public Sub LineErrRoutine00ClipsAgainstTheDiagramPanel()
+        ShowForm1()
+        ' A segment inside the 225-pixel panel keeps its first end and runs on past the second
+        ' to the box enlarged by 1000 pixels; one beside the panel is not drawn.
+        Dim clip = GetType(ColorSpaceControl.xyControl).Assembly.GetType("ColorSpaceControl.batei_main").GetMethod("LineErrRoutine00")
+        Dim ends() As Object = {10.0F, 20.0F, 100.0F, 20.0F}
+        Assert.Equal(1S, CShort(clip.Invoke(Nothing, ends)))
+        Assert.Equal(New Object() {10.0F, 20.0F, 1224.0F, 20.0F}, ends)
+        ends = {300.0F, 20.0F, 400.0F, 120.0F}
+        Assert.Equal(0S, CShort(clip.Invoke(Nothing, ends)))
+    End Sub
+
+    <Fact>
     Public Sub ValToZahyoMapsWindowOffsetsToPanelPixels()
         ' 1x: 0..0.85 across the 225-pixel client, y upwards from the bottom edge.
         SetField("Magnification", 1S)
