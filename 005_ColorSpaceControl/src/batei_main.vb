@@ -2351,17 +2351,21 @@ Module batei_main
         On Error GoTo L0
         ' Sx and Sy are ByRef. When a caller passes array elements, as SetCIEXYZ does, the results
         ' are written straight into the array.
+        ' Single division by zero gives NaN or infinity without raising, so a zero sum raises
+        ' error 11 (division by zero) here for the handler.
         Sx = X / (X + Y + Z)
+        If X + Y + Z = 0 Then Error 11
         On Error GoTo L1
         Sy = Y / (X + Y + Z)
+        If X + Y + Z = 0 Then Error 11
         ' This exit keeps the normal path from falling into the handlers below.
         Exit Function
 
 L0:
         Sx = 0
         ValSet_Sxy = ValSet_Sxy Or 1
-        ' Resume Next continues at the statement after the failed x division. That statement arms
-        ' L1, so the y coordinate is still attempted.
+        ' Resume Next continues at the statement after the failed x division or its zero check.
+        ' That statement arms L1, so the y coordinate is still attempted.
         Resume Next
 
 L1:
@@ -2614,8 +2618,8 @@ LABEL_LINEERR00:
 
     ''' <summary>
     ''' Fills the colour-matching table and the blackbody locus, then derives the spectral boundary
-    ''' in xy and the purple line. It must run before anything reads CieTable, KokutaiSxy,
-    ''' SpectralSxy or PurpleSxy, because all of them start empty.
+    ''' in xy, uv and u'v' and their purple lines. It must run before anything reads CieTable,
+    ''' KokutaiSxy, the Spectral or the Purple arrays, because all of them start empty.
     ''' </summary>
     Public Sub SetCIEXYZ()
         ' Both tables must be filled before the loop below reads CieTable.
@@ -2628,8 +2632,8 @@ LABEL_LINEERR00:
         Dim SuvDiffY As Single, SxyDiffX As Single, SxyDiffY As Single
 
         ' There is one spectral point per table row, 0 to 400, matching PRGHACHOMAX = 401 entries.
-        ' Only set 0 of Xcie, Ycie, CieZ and SpectralSxy is filled. In SpectralSxy the second
-        ' index picks x (0) or y (1).
+        ' Only set 0 of Xcie, Ycie, CieZ and the Spectral arrays is filled. In SpectralSxy the
+        ' second index picks x (0) or y (1), in SpectralSuv u or v, in SpectralSudvd u' or v'.
         For i = 0 To 400
             Dim X As Single = CieTable(i, 1)
             Dim Y As Single = CieTable(i, 2)
@@ -2645,6 +2649,11 @@ LABEL_LINEERR00:
             ' The status flags are passed as 0, so the early exit with status 3 cannot happen
             ' here. Rtn is not read afterwards.
             Rtn = ValSet_Sxy(X, Y, Z, 0, 0, 0, SpectralSxy(0, 0, i), SpectralSxy(0, 1, i))
+            ' CIE 1960 uv and CIE 1976 u'v' of the same point, for their purple lines below.
+            SpectralSuv(0, 0, i) = 4 * X / (X + 15 * Y + 3 * Z)
+            SpectralSuv(0, 1, i) = 6 * Y / (X + 15 * Y + 3 * Z)
+            SpectralSudvd(0, 0, i) = SpectralSuv(0, 0, i)
+            SpectralSudvd(0, 1, i) = 9 * Y / (X + 15 * Y + 3 * Z)
             Xcie(0, i) = X
             Ycie(0, i) = Y
             CieZ(0, i) = Z

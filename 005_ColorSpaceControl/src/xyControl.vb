@@ -1299,7 +1299,7 @@ ErrTrap1:
             scaleX = scaleY
         End If
         Me.Size = New Size(CInt(XYSIZEX * scaleX), CInt(XYSIZEY * scaleY))
-        xyDiagramPic.Location = New Point(CInt(XYDIAGRAMPICLOCX * scaleX), CInt(XYDIAGRAMPICLOCX * scaleY))
+        xyDiagramPic.Location = New Point(CInt(XYDIAGRAMPICLOCX * scaleX), CInt(XYDIAGRAMPICLOCY * scaleY))
         XyPanel.Location = New Point(CInt(XYPANELLOCX * scaleX), CInt(XYPANELLOCY * scaleY))
         XyPanel.Size = New Size(CInt(INNERPANELX * scaleX), CInt(INNERPANELY * scaleY))
         xyDiagramPic.Size = New Size(CInt(INNERPANELX * scaleX), CInt(INNERPANELY * scaleY))
