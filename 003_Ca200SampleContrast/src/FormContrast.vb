@@ -134,8 +134,8 @@ errCalzero:
 
 		MeasureUniformity = False
 
-		' A failing analyzer, generator or grid call does not stop the loop. If a probe read
-		' fails, its field keeps the value from the previous point.
+		' A failing generator or grid call does not stop the loop. A failed reading ends the run
+		' with its message, as a non-positive Lv does.
 		On Error Resume Next
 
 		'Initialize uniformity data
@@ -203,6 +203,7 @@ errCalzero:
 				' UpdateGUI all use this same order.
 				ilCurDataElements = k + (i - 1) * j
 				'White
+				Err.Clear()
 				objCa.Measure()
 				' Date and time are taken separately, right after the reading.
 				typCurrentMeasurementData.dateColorData = Today
@@ -221,6 +222,11 @@ errCalzero:
                 typCurrentMeasurementData.svd = objProbe.vd
                 typCurrentMeasurementData.sduv = objProbe.duv
 				typCurrentMeasurementData.LT = objProbe.T
+				If Err.Number <> 0 Then
+					MsgBox(Err.Description)
+					MeasureUniformity = False
+					Exit Function
+				End If
 
 				' Grid rows are 0-based, while the xy chart gets the 1-based number of the same
 				' reading.
@@ -274,6 +280,7 @@ errCalzero:
 				If lMeasureOption = MSR_CONTRAST Then
 					'Black
 					objVGControl.SetGVideoLevel(0, 0, 0)
+					Err.Clear()
 					objCa.Measure()
 					typCurrentMeasurementData.dateColorData = Today
 					typCurrentMeasurementData.timeColorData = TimeOfDay
@@ -291,6 +298,11 @@ errCalzero:
                     typCurrentMeasurementData.svd = objProbe.vd
                     typCurrentMeasurementData.sduv = objProbe.duv
 					typCurrentMeasurementData.LT = objProbe.T
+					If Err.Number <> 0 Then
+						MsgBox(Err.Description)
+						MeasureUniformity = False
+						Exit Function
+					End If
 
 					SetSingleData((lTotalData + lCurDataElements - 1))
 					xyControl1.AddXYGraphData((lTotalData + lCurDataElements))
@@ -308,9 +320,9 @@ errCalzero:
 					sBlackLvSum = sBlackLvSum + typCurrentMeasurementData.sLv
 					lBlackCount = lBlackCount + 1
 
-					' A non-positive white Lv aborts the whole run and returns False. Stats
-					' gathered so far stay in the fields.
-					If asLvWhite(ilCurDataElements) <= 0# Then
+					' A non-positive white or black Lv aborts the whole run and returns False.
+					' Stats gathered so far stay in the fields.
+					If asLvWhite(ilCurDataElements) <= 0# OrElse asLvBlack(ilCurDataElements) <= 0# Then
 						MsgBox("detected Lv <= 0")
 						MeasureUniformity = False
 						Exit Function
@@ -406,12 +418,13 @@ errCalzero:
 	End Sub
 
 	''' <summary>
-	''' Each activation rereads the display mode and runs GridInit, which also clears the xy chart.
+	''' Each activation rereads the display mode. Only the first, before the grid has rows, runs
+	''' GridInit, which also clears the xy chart; a measurement run's own GridInit does it after that.
 	''' Shown as well: Mono raises Activated only through a window manager.
 	''' </summary>
 	Private Sub FormContrast_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated, MyBase.Shown
 		lDisplayMode = objCa.DisplayMode
-		Call GridInit()
+		If grdDataList.RowCount = 0 Then Call GridInit()
 	End Sub
 
     Public Sub Form_Initialize_Renamed()
@@ -614,7 +627,12 @@ cacerror:
         strCsvDelimiter = getCsvDelimiter()
 
         i = FreeFile()
+        Err.Clear()
         FileOpen(i, strFileName, OpenMode.Output, OpenAccess.Write, OpenShare.Shared)
+        If Err.Number <> 0 Then
+            MsgBox("Not saved: " & Err.Description)
+            Exit Sub
+        End If
 
         If lMeasureSpec = MSR_5x5 Then
             If lMeasureOption = MSR_CONTRAST Then
