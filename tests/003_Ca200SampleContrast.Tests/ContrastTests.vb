@@ -217,6 +217,20 @@ Public Class ContrastTests
         Assert.Equal({"""du'v' Max""", """" & DuvMax().ToString("0.0000") & """"}, lines.Skip(29))
     End Sub
 
+    ''' <summary>The file is held open without sharing by another program (here the test).</summary>
+    <Fact>
+    Public Sub SaveToAFileThatCannotBeOpenedSaysSo()
+        Dim texts As List(Of String)
+        Using File.Open(Path.Combine(dir, "u5.csv"), FileMode.Create, FileAccess.ReadWrite, FileShare.None)
+            texts = Run(Contrast3x3(), Sub(f)
+                                           DirectCast(Member(f, "_cmdDiagSave"), SaveFileDialog).OverwritePrompt = False
+                                           ClickSave(f)
+                                       End Sub, act:=AddressOf SaveAsU5)
+        End Using
+        Assert.Contains("Not saved", texts.Last())
+        Assert.Equal(0, New FileInfo(Path.Combine(dir, "u5.csv")).Length)
+    End Sub
+
     ''' <summary>Where "," is the decimal separator, ";" separates the fields.</summary>
     <Fact>
     Public Sub SaveSeparatesWithSemicolonsWhereTheDecimalSeparatorIsAComma()
@@ -252,15 +266,52 @@ Public Class ContrastTests
                  End Sub)
     End Sub
 
-    <Fact>
-    Public Sub MeasureStopsWhenAWhiteReadingHasNoLight()
-        Dim texts = Run(Xyz(0, 0, 0) & Xyz(0.19, 0.2, 0.22), Sub(f)
-                                                                 Measure(f, True, True)
-                                                                 Assert.Equal("-1.000", Find(Of Label)(f, "Labelduv").Text)
-                                                                 Assert.True(Find(Of Button)(f, "CommandMsr").Enabled)
-                                                             End Sub)
+    ''' <summary>A black reading of 0 (below the range on a dark panel) would make the contrast infinite.</summary>
+    <Theory>
+    <InlineData("0 0 0", "0.19 0.2 0.22")>
+    <InlineData("190.1 200 217.8", "0 0 0")>
+    Public Sub MeasureStopsWhenAWhiteOrBlackReadingHasNoLight(white As String, black As String)
+        Dim texts = Run(white & vbLf & black & vbLf, Sub(f)
+                                                         Measure(f, True, True)
+                                                         Assert.Equal("-1.000", Find(Of Label)(f, "Labelduv").Text)
+                                                         Assert.True(Find(Of Button)(f, "CommandMsr").Enabled)
+                                                     End Sub)
         Assert.Single(Prompts(texts))
         Assert.Contains(texts, Function(x) x.Contains("detected Lv <= 0"))
+    End Sub
+
+    ''' <summary>The stand-in's second reading is taken away, so its Measure fails as a lost probe's does.</summary>
+    <Fact>
+    Public Sub MeasureStopsWhenAReadingFails()
+        Dim texts = Run(Contrast3x3(), Sub(f)
+                                           Dim ca = Member(program, "objCa")
+                                           DirectCast(Member(ca, "m_Readings"), IList)(1) = Nothing
+                                           Measure(f, True, False)
+                                           Dim g = Find(Of DataGridView)(f, "grdDataList")
+                                           Assert.Equal("200.0", g.Item(6, 0).Value)
+                                           Assert.Null(g.Item(6, 1).Value)
+                                       End Sub)
+        Assert.Equal(2, Prompts(texts).Length)
+        Assert.DoesNotContain("Location", texts.Last())
+    End Sub
+
+    ''' <summary>
+    ''' Closing each point's prompt activates the form again under Windows (here raised by hand):
+    ''' the run keeps every point on the chart and the grid keeps its 500 rows.
+    ''' </summary>
+    <Fact>
+    Public Sub ActivatingTheFormKeepsTheRunsChartAndGrid()
+        Run(Contrast3x3(), Sub(f)
+                               Measure(f, True, True)
+                               Assert.Equal(500, Find(Of DataGridView)(f, "grdDataList").RowCount)
+                               Dim data = DirectCast(Member(Member(f, "_xyControl1"), "Data"), Array)
+                               Assert.Equal(18, data.Cast(Of Object)().Count(Function(p) CBool(Member(p, "bVisibleFlag"))))
+                           End Sub,
+            act:=Sub(d)
+                     Dim f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Name = "FormContrast")
+                     If f IsNot Nothing Then GetType(Form).GetMethod("OnActivated", AnyMember).Invoke(f, {EventArgs.Empty})
+                     d.DialogResult = DialogResult.OK
+                 End Sub)
     End Sub
 
     <Fact>
