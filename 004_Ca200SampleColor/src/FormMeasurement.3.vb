@@ -467,7 +467,7 @@ ErrHandler:
             grdDataList.FirstDisplayedScrollingRowIndex = 0
         End If
 
-        If ListNo > 600 Then
+        If ListNo >= 600 Then
             CommandMeasure.Enabled = False
         End If
 

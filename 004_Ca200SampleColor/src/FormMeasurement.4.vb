@@ -170,8 +170,8 @@ Partial Friend Class FormMeasurement
 		CommandMeasure.Enabled = True
 		CommandStop.Enabled = False
 
-		' Past 600 rows, further runs are blocked. TextCountVal_Leave also caps one run at 600.
-		If ListNo > 600 Then CommandMeasure.Enabled = False
+		' At 600 rows, further runs are blocked. TextCountVal_Leave also caps one run at 600.
+		If ListNo >= 600 Then CommandMeasure.Enabled = False
 
         If _OptionFast_1.Checked = True AndAlso SelectDataName = "COLOR" Then   'FastMode Color.
 
