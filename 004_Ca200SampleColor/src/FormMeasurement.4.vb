@@ -355,7 +355,7 @@ ErrorHandler:
         If Me.Tag <> "END" Then 'VB was not closed
             If lDisplayMode <> objCa.DisplayMode Then
                 'Return display mode
-                objCa.DisplayMode = objCa.DisplayMode
+                objCa.DisplayMode = lDisplayMode
             End If
             Me.Hide()
             Cancel = True
