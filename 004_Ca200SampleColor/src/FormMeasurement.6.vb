@@ -240,14 +240,14 @@ Partial Friend Class FormMeasurement
                     Case "COLOR", "FMA"
                         ' Adding 0.005 before formatting to two decimals lifts the axis top just
                         ' above the data; for example, 0.3512 becomes 0.36.
-                        DispMaxY(1) = Val((DispMaxY(1) + 0.005).ToString("0.00"))
+                        DispMaxY(1) = CDbl((DispMaxY(1) + 0.005).ToString("0.00"))
                     Case "JEITA"
                         ' Int rounds toward minus infinity, so subtracting 0.5 first pushes the
                         ' negative JEITA limit down to a whole number; for example, -3.2 becomes
                         ' -4.
-                        DispMaxY(1) = Val((Int(DispMaxY(1) - 0.5)).ToString("0.0"))
+                        DispMaxY(1) = CDbl((Int(DispMaxY(1) - 0.5)).ToString("0.0"))
                 End Select
-                DispMaxY(2) = Val((DispMaxY(2) + 0.005).ToString("0.00"))
+                DispMaxY(2) = CDbl((DispMaxY(2) + 0.005).ToString("0.00"))
 
                 'Data start
                 Select Case SelectDataName
