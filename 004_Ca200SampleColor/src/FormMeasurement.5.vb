@@ -363,7 +363,7 @@ Partial Friend Class FormMeasurement
 
 	''' <summary>
 	''' Rewrites rows 0 to ListNo-1 from typMeasurementData, which needs at least ListNo entries.
-	''' FMA and JEITA use default number formatting here, and JEITA fills only columns 1-4.
+	''' FMA and JEITA use default number formatting here, and JEITA fills column 1 and columns 62-64.
 	''' </summary>
 	Public Sub SetSingleDataAfter()
 		Dim i As Short
@@ -397,9 +397,9 @@ Partial Friend Class FormMeasurement
 					grdDataList.Item(4, i).Value = typMeasurementData(i).timeFMAData.ToString("HH:mm:ss")
 				Case "JEITA"
 					grdDataList.Item(1, i).Value = typMeasurementData(i).sJEITA.ToString
-					grdDataList.Item(2, i).Value = typMeasurementData(i).lJEITAStatus.ToString
-					grdDataList.Item(3, i).Value = typMeasurementData(i).dateJEITAData.ToString("yyyy/MM/dd")
-					grdDataList.Item(4, i).Value = typMeasurementData(i).timeJEITAData.ToString("HH:mm:ss")
+					grdDataList.Item(62, i).Value = typMeasurementData(i).lJEITAStatus.ToString
+					grdDataList.Item(63, i).Value = typMeasurementData(i).dateJEITAData.ToString("yyyy/MM/dd")
+					grdDataList.Item(64, i).Value = typMeasurementData(i).timeJEITAData.ToString("HH:mm:ss")
 			End Select
 		Next
 
