@@ -366,7 +366,7 @@ Partial Friend Class FormMeasurement
         Select Case SelectDataName
             Case "COLOR"
                 Mag = DispMaxY(0) / DispStep
-                If DispMaxY(0) - (Mag * j) - Int(DispMaxY(0) - (Mag * j)) <> 0 Then
+                If Mag - Int(Mag) <> 0 Then
                     str = "0.0"
                 Else
                     str = "0"
