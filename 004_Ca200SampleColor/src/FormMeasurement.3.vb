@@ -482,7 +482,10 @@ ErrHandler:
     End Sub
 
     Private Sub SingleMeasure()
-        On Error Resume Next
+        ' Holds the button the user picked in the error box.
+        Dim nResp As Short
+
+        On Error GoTo ErrHandler
 
         Select Case SelectDataName
             Case "COLOR"
@@ -536,6 +539,24 @@ ErrHandler:
         End Select
         ' Runs for every mode once the current reading is stored.
         SetCurrentData()
+        Exit Sub
+
+ErrHandler:
+        ' A failed reading is reported as in Command0Cal_Click: Abort ends the program, Retry
+        ' takes the failed call again, and Ignore goes on with the next statement.
+        Dim msg As String
+        msg = "Error from Ca200Sample_Color" + Chr(10) + Chr(13)
+        msg = msg + Err.Description + Chr(10) + Chr(13)
+        msg = msg + "HRESULT " + CStr(Err.Number - &H80040200)
+        nResp = MsgBox(msg, MsgBoxStyle.AbortRetryIgnore)
+        Select Case nResp
+            Case MsgBoxResult.Abort
+                End
+            Case MsgBoxResult.Retry
+                Resume
+            Case MsgBoxResult.Ignore
+                Resume Next
+        End Select
     End Sub
 
 End Class
