@@ -30,7 +30,7 @@ Partial Friend Class FormMeasurement
         End If
 
         'Measurement Start
-        lCount = Convert.ToInt32(TextCountVal.Text)
+        lCount = CInt(Val(TextCountVal.Text))
 
         bStop = False
 		' A zero count returns before the buttons are switched, so Measure stays enabled.
