@@ -197,9 +197,8 @@ Partial Friend Class FormMeasurement
                 Next i
         End Select
 
-        ' From here on, a failing dialog or file call does not raise an error; the next statement
-        ' runs.
-        On Error Resume Next
+        ' From here on, a failing dialog or file call ends the save with a message.
+        On Error GoTo SaveError
 
         Dim lFileNo As Short
 
@@ -294,7 +293,11 @@ Partial Friend Class FormMeasurement
         End Select
 
         FileClose(lFileNo)
+        Exit Sub
 
+SaveError:
+        MsgBox("Error from Ca200Sample_Color" + Chr(10) + Chr(13) + Err.Description)
+        FileClose(lFileNo)
     End Sub
 
 
