@@ -156,8 +156,8 @@ Partial Friend Class FormMeasurement
 					Exit Sub
 				End If
 			Case 2
-				' Accepts Lv strictly between 0.01 and 10000.
-				If Val(DataValTemp) >= 10000 OrElse Val(DataValTemp) <= 0.01 Then
+				' Accepts Lv from 0.01 up to, but not including, 10000.
+				If Val(DataValTemp) >= 10000 OrElse Val(DataValTemp) < 0.01 Then
 					MsgBox("0.01 <= Lv <= 9999.9")
 					TextData.Text = BeforeData(Index)
 					If isGerman() Then
