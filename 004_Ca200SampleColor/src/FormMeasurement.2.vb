@@ -155,7 +155,7 @@ HandleError:
             End If
         Next
         For i = 0 To 7
-            destX = 6 / twipstoPixYJeita   '文字の表示位置
+            destX = 6 / twipstoPixXJeita   '文字の表示位置
             DestY = (17 + (i * 15)) / twipstoPixYJeita
             ' Labels step by 10 dB: 0, -10, ... -70 for i = 0..7. Each sits 3 units above its grid
             ' line at 20 + 15*i.
@@ -240,6 +240,7 @@ HandleError:
             objPen.Color = Color.FromArgb(255, 255, 255)
             objGraphicsCa.DrawLine(objPen, x1, y1, x2, y2)
         Next
+        Font1.Dispose()
         Font1 = New System.Drawing.Font("Arial", 8)
         destX = 37 / twipstoPixXJeita
         DestY = 225

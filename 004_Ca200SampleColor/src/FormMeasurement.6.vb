@@ -92,7 +92,8 @@ Partial Friend Class FormMeasurement
         Select Case ListNo
             ' A negative ListNo means there is no data, so nothing is drawn.
             Case Is < 0     'no Data
-                cgraphics.Dispose()
+                cgraphics.Dispose() : Font1.Dispose() : SBrush1.Dispose() : FontOpt.Dispose()
+                BackGroundPen.Dispose() : PenDisp(0).Dispose() : PenDisp(1).Dispose() : PenDisp(2).Dispose()
                 Exit Sub
 
             Case Else
@@ -309,6 +310,7 @@ Partial Friend Class FormMeasurement
                 Next k
         End Select
 
+        Font1.Dispose()
         Font1 = New Font("Arial", 6)
 
         ''''''''''''''''''''''''''''''''''''
@@ -421,6 +423,7 @@ Partial Friend Class FormMeasurement
         SBrush1.Dispose()
         cgraphics.Dispose()
         BackGroundPen.Dispose()
+        PenDisp(0).Dispose() : PenDisp(1).Dispose() : PenDisp(2).Dispose() : FontOpt.Dispose()
         Exit Sub
         Resume Next
         Font1.Dispose()
