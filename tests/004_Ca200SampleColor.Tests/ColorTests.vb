@@ -128,19 +128,39 @@ Public Class ColorTests
         Ctl(Of TextBox)("TextIntervalSec").Text = sec
     End Sub
 
-    ''' <summary>Save... with the file dialog answered by the given path; returns the file's lines.</summary>
-    Private Function Save(name As String) As String()
-        Dim file = Path.Combine(dir, name)
+    ''' <summary>Save... with the file dialog answered by the given path and any message closed; returns the messages.</summary>
+    Private Function SaveAs(name As String) As String
         ' Mono's file dialog opens in the folder it used last, which an earlier test has deleted.
         DirectCast(Fm("cmdDiagSave"), SaveFileDialog).InitialDirectory = dir
         Using d As New Dialogs(act:=Sub(dlg)
                                         Dim all = dlg.Controls.Cast(Of Control)().SelectMany(Function(c) c.Controls.Cast(Of Control)().Concat({c}))
-                                        all.Last(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.Text = "").Text = file
+                                        If Not all.OfType(Of Button)().Any(Function(b) b.Text = "Save") Then dlg.DialogResult = DialogResult.OK : Exit Sub
+                                        all.Last(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.Text = "").Text = Path.Combine(dir, name)
                                         all.OfType(Of Button)().Single(Function(b) b.Text = "Save").PerformClick()
                                     End Sub)
             Click("CommandSave")
+            Return d.AllText
         End Using
-        Return IO.File.ReadAllLines(Path.ChangeExtension(file, "csv"))
+    End Function
+
+    ''' <summary>Save... to the given path; returns the file's lines.</summary>
+    Private Function Save(name As String) As String()
+        SaveAs(name)
+        Return IO.File.ReadAllLines(Path.ChangeExtension(Path.Combine(dir, name), "csv"))
+    End Function
+
+    ''' <summary>What the screen shows of the control's client area.</summary>
+    Private Shared Function Snap(c As Control) As Bitmap
+        Dim b As New Bitmap(c.ClientSize.Width, c.ClientSize.Height)
+        Using g = Graphics.FromImage(b)
+            g.CopyFromScreen(c.PointToScreen(Drawing.Point.Empty), Drawing.Point.Empty, b.Size)
+        End Using
+        Return b
+    End Function
+
+    ''' <summary>How many pixels of the picture in the given columns and rows pass the test.</summary>
+    Private Shared Function Count(b As Bitmap, test As Func(Of Color, Boolean), x0 As Integer, x1 As Integer, y0 As Integer, y1 As Integer) As Integer
+        Return Enumerable.Range(x0, x1 - x0 + 1).Sum(Function(x) Enumerable.Range(y0, y1 - y0 + 1).Count(Function(y) test(b.GetPixel(x, y))))
     End Function
 
     <Fact>
@@ -235,6 +255,20 @@ Public Class ColorTests
             Assert.Equal(2 / Double.Parse(m.Groups(1).Value), Double.Parse(m.Groups(2).Value), 1)
         End Using
         Assert.Equal({"95.05", "41.24"}, {Row(0)(1), Row(1)(1)})
+        Assert.Equal({"0.3127", "0.6401"}, {Point(1).Item1.ToString("0.0000"), Point(2).Item1.ToString("0.0000")})
+    End Sub
+
+    <Fact>
+    Public Sub M4_RunThatFillsAll600RowsLeavesMeasureOffUntilDataClear()
+        Open()
+        Continuous("600", "0", fast:=True)
+        Using d As New Dialogs
+            Click("CommandMeasure")
+        End Using
+        Assert.Equal({"600", "18.05"}, {Row(599)(0), Row(599)(1)})
+        Assert.False(Ctl(Of Button)("CommandMeasure").Enabled)
+        Click("CommandDataClear")
+        Assert.True(Ctl(Of Button)("CommandMeasure").Enabled)
     End Sub
 
     <Fact>
@@ -279,6 +313,15 @@ Public Class ColorTests
     End Sub
 
     <Fact>
+    Public Sub M5_SaveThatCannotWriteTheFileSaysSo()
+        Open()
+        Click("CommandMeasure")
+        ' A folder stands where the CSV would go, so the file cannot be opened (even by root).
+        Directory.CreateDirectory(Path.Combine(dir, "busy.csv"))
+        Assert.Contains("Error from Ca200Sample_Color", SaveAs("busy.txt"))
+    End Sub
+
+    <Fact>
     Public Sub M6_WrongReferenceIsRefusedAndAGoodOneIsUsedForTheBars()
         Open()
         Assert.Contains("0. < x/y < 1.", Enter("_TextRefData_0", "1.5"))
@@ -294,8 +337,10 @@ Public Class ColorTests
         Assert.Equal("0.329", Ctl(Of TextBox)("_TextRefData_1").Text)
         Assert.Contains("0. < x/y < 1.", Enter("_TextRefData_1", "0"))
         Assert.Contains("0.01 <= Lv <= 9999.9", Enter("_TextRefData_2", "10000"))
-        Assert.Contains("0.01 <= Lv <= 9999.9", Enter("_TextRefData_2", "0.01"))
+        Assert.Contains("0.01 <= Lv <= 9999.9", Enter("_TextRefData_2", "0.009"))
         Assert.Equal(100.0F, Ref("sRefLv"))
+        Assert.Equal("", Enter("_TextRefData_2", "0.01"))
+        Assert.Equal(0.01F, Ref("sRefLv"))
         Assert.Equal("", Enter("_TextRefData_1", "0.3"))
         Assert.Equal(0.3F, Ref("sRefy"))
         Assert.Equal("", Enter("_TextRefData_0", ""))
@@ -342,6 +387,24 @@ Public Class ColorTests
         Run("grdDataList_CellMouseUp", Grid, at(1))
         Assert.Equal({False, True, False}, {Point(1).Item3, Point(2).Item3, Point(3).Item3})
         Assert.Equal(0.6401F, Point(2).Item1, 4)
+    End Sub
+
+    <Fact>
+    Public Sub M7_LineGraphAxesWithADecimalCommaAndASmallLv()
+        ' Five readings of Lv 2.3: the Lv axis runs to 2.5 in steps of 0.25.
+        File.WriteAllText(Path.Combine(dir, "readings.txt"), "1 2.3 1" & vbLf)
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("de-DE")
+        Open()
+        For i = 1 To 5
+            Click("CommandMeasure")
+        Next
+        Click("GraphChangeDown")
+        Application.DoEvents()
+        Dim graph = Snap(Ctl(Of Panel)("PicGraph"))
+        ' The x curve (green) below the legend, and the Lv labels on the left with their decimals
+        ' (a one-digit label ends before column 8, the grid starts at 15).
+        Assert.True(Count(graph, Function(c) c.R < 90 AndAlso c.G > 200 AndAlso c.B < 90, 0, graph.Width - 1, 14, graph.Height - 1) > 50)
+        Assert.True(Count(graph, Function(c) c.R < 90 AndAlso c.G < 90 AndAlso c.B < 90, 8, 13, 0, graph.Height - 1) > 20)
     End Sub
 
     <Fact>
