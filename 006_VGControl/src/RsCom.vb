@@ -71,7 +71,12 @@ Public Module RsCom
         End If
         ' The reply is taken, so the next call waits for the device's next answer.
         dataReadReady = False
-        While (readPort.BytesToRead > 0)
+        ' A reply ends with CR LF and may arrive in pieces, so reading goes on until its LF or the
+        ' timeout.
+        strReceiveString += readPort.ReadExisting()
+        While Not strReceiveString.EndsWith(vbLf) And (x < i)
+            System.Threading.Thread.Sleep(SleepTime)
+            x = x + 1
             strReceiveString += readPort.ReadExisting()
         End While
         Return 0
