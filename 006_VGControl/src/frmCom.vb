@@ -10,6 +10,7 @@ Friend Class frmCom
 	Private Sub combSet()
 		''combtim
 		Dim i As Short
+		cobTimingName.Items.Clear()
 		' DataNo is the last index, not a count.
 		For i = 0 To VgMain.DataNo
 			cobTimingName.Items.Add((VgMain.tm(i).Name))
@@ -233,6 +234,7 @@ Friend Class frmCom
 		
 		''現タイミング制御からタイミングを設定する
 		Call VgMain.PgFile_read()
+		Call combSet()
 	End Sub
 	
 	Private Sub frmCom_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
@@ -241,6 +243,7 @@ Friend Class frmCom
 		Dim i As Short
 		
 		''画面に登録されている全タイミングを表示
+		cobTimingName.Items.Clear()
 		For i = 0 To VgMain.DataNo
 			cobTimingName.Items.Add((VgMain.tm(i).Name))
 		Next 
