@@ -93,7 +93,7 @@ Friend Class FrmSquaSet
         numData = CInt(Val(txtBoxSizeX.Text))
         If numData < 0 Or numData > 100 Then
             msg = "Ranze is 0-100."
-            MsgBox(msg, MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.YesNo, "Setting Error")
+            MsgBox(msg, MsgBoxStyle.OkOnly, "Setting Error")
             txtBoxSizeX.Text = BeforeDataSX
             Exit Sub
         End If
@@ -133,7 +133,7 @@ Friend Class FrmSquaSet
         numData = CInt(Val(txtBoxSizeY.Text))
         If numData < 0 Or numData > 100 Then
             msg = "Ranze is 0-100."
-            MsgBox(msg, MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.YesNo, "Setting Error")
+            MsgBox(msg, MsgBoxStyle.OkOnly, "Setting Error")
             txtBoxSizeY.Text = BeforeDataSY
             Exit Sub
         End If
@@ -174,7 +174,7 @@ Friend Class FrmSquaSet
         numData = CInt(Val(txtPosX.Text))
         If numData < 0 Or numData > 100 Then
             msg = "Ranze is 0-100."
-            MsgBox(msg, MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.YesNo, "Setting Error")
+            MsgBox(msg, MsgBoxStyle.OkOnly, "Setting Error")
             txtPosX.Text = BeforeDataPX
             Exit Sub
         End If
@@ -215,7 +215,7 @@ Friend Class FrmSquaSet
         numData = CInt(Val(txtPosY.Text))
         If numData < 0 Or numData > 100 Then
             msg = "Ranze is 0-100."
-            MsgBox(msg, MsgBoxStyle.AbortRetryIgnore Or MsgBoxStyle.YesNo, "Setting Error")
+            MsgBox(msg, MsgBoxStyle.OkOnly, "Setting Error")
             txtPosY.Text = BeforeDataPY
             Exit Sub
         End If

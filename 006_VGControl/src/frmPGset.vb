@@ -479,7 +479,7 @@ EventExitSub:
 				' Zero is accepted as its own value. Anything else must lie between the lower
 				' limit (4 or 8) and 4076.
 				If carrerWk <> 0 And (carrerWk < MaxPixel Or carrerWk > 4076) Then
-					MsgBox("H Back Porch (0," & MaxPixel & "-4076)", MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.YesNo, "Setting Error")
+					MsgBox("H Back Porch (0," & MaxPixel & "-4076)", MsgBoxStyle.OkOnly, "Setting Error")
 					' Each rejected entry restores the last accepted text and exits. That skips
 					' the front porch recomputation.
 					gettxtHset(Index).Text = BeforeDataH(Index)
@@ -494,7 +494,7 @@ EventExitSub:
 				End If
 				
 				If carrerWk < MaxPixel Or carrerWk > 2000 Then
-					MsgBox("H SYNC (" & MaxPixel & "-2000)", MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.YesNo, "Setting Error")
+					MsgBox("H SYNC (" & MaxPixel & "-2000)", MsgBoxStyle.OkOnly, "Setting Error")
 					gettxtHset(Index).Text = BeforeDataH(Index)
 					Exit Sub
 				End If
@@ -507,7 +507,7 @@ EventExitSub:
 				End If
 				
 				If carrerWk < MaxPixel Or carrerWk > 4000 Then
-					MsgBox("H Resolution (" & MaxPixel & "-4000)", MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.YesNo, "Setting Error")
+					MsgBox("H Resolution (" & MaxPixel & "-4000)", MsgBoxStyle.OkOnly, "Setting Error")
 					gettxtHset(Index).Text = BeforeDataH(Index)
 					Exit Sub
 				End If
@@ -520,7 +520,7 @@ EventExitSub:
 				End If
 				
 				If carrerWk < MaxPixel Or carrerWk > 8192 Then
-					MsgBox("H Total Pixel Number (" & MaxPixel & "-8192)", MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.YesNo, "Setting Error")
+					MsgBox("H Total Pixel Number (" & MaxPixel & "-8192)", MsgBoxStyle.OkOnly, "Setting Error")
 					gettxtHset(Index).Text = BeforeDataH(Index)
 					Exit Sub
 				End If
@@ -533,7 +533,7 @@ EventExitSub:
 				If LineLength < 5 Or LineLength > 250 Then
 					' The allowed limits shown are 5e6/TotalPixel and 250e6/TotalPixel, rounded.
 					' For 1328 pixels that is 3765-188253.
-					MsgBox("H Frequency (" & Int(5000000 / TotalPixel + 0.5) & "-" & Int(250000000 / TotalPixel + 0.5) & ")", MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.YesNo, "Setting Error")
+					MsgBox("H Frequency (" & Int(5000000 / TotalPixel + 0.5) & "-" & Int(250000000 / TotalPixel + 0.5) & ")", MsgBoxStyle.OkOnly, "Setting Error")
 					' There is no Exit Sub here. The restored text already carries "[Hz]", which
 					' the cut below strips before the unit is appended again, so the suffix is not
 					' doubled.
@@ -625,7 +625,7 @@ EventExitSub:
 		' The trimmed name must be 1..19 characters.
 		If length > 19 Or length <= 0 Then
 			
-			MsgBox("The number of letter is less than 1-20 characters.", MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.YesNo, "Error")
+			MsgBox("The number of letter is less than 1-20 characters.", MsgBoxStyle.OkOnly, "Error")
 			
 			txtName.Text = BeforeDataName
 			' Focus goes back to the name box, so the user cannot leave it until the name is
@@ -688,7 +688,7 @@ EventExitSub:
 		If Ws < 300 Or Ws > 1200 Then
 			
 			wStr = "Video Level (300-1200 mv)"
-			MsgBox(wStr, MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.YesNo, "Setting Error")
+			MsgBox(wStr, MsgBoxStyle.OkOnly, "Setting Error")
 			txtVlevel.Text = BeforeDataVL
 			Exit Sub
 			
@@ -793,28 +793,28 @@ EventExitSub:
 			Case 1
 				If Ws < 0 Or Ws > 4000 Then
 					wStr = "V Back porch (0-4000)"
-					MsgBox(wStr, MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.YesNo, "Setting Error")
+					MsgBox(wStr, MsgBoxStyle.OkOnly, "Setting Error")
 					gettxtVset(Index).Text = BeforeDataV(Index)
 					Exit Sub
 				End If
 			Case 2
 				If Ws < 1 Or Ws > 99 Then
 					wStr = "V Sync Width (1-99)"
-					MsgBox(wStr, MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.YesNo, "Setting Error")
+					MsgBox(wStr, MsgBoxStyle.OkOnly, "Setting Error")
 					gettxtVset(Index).Text = BeforeDataV(Index)
 					Exit Sub
 				End If
 			Case 3
 				If Ws < 16 Or Ws > 4000 Then
 					wStr = "V Resolution (16-4000)"
-					MsgBox(wStr, MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.YesNo, "Setting Error")
+					MsgBox(wStr, MsgBoxStyle.OkOnly, "Setting Error")
 					gettxtVset(Index).Text = BeforeDataV(Index)
 					Exit Sub
 				End If
 			Case 4
 				If Ws < 100 Or Ws > 8192 Then
 					wStr = "V Resolution (100-8192)"
-					MsgBox(wStr, MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.YesNo, "Setting Error")
+					MsgBox(wStr, MsgBoxStyle.OkOnly, "Setting Error")
 					gettxtVset(Index).Text = BeforeDataV(Index)
 					Exit Sub
 				End If
