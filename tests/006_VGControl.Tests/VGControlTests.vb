@@ -170,6 +170,18 @@ Public Class VGControlTests
     End Sub
 
     <Fact>
+    Public Sub V4_ComListsEachTimingOnceAtEveryOpen()
+        Start()
+        Dim listed As New List(Of String())
+        For pass = 1 To 2
+            UseCom(Sub(f) listed.Add(Find(Of ComboBox)(f, "cobTimingName").Items.Cast(Of String)().ToArray()))
+            handled.Clear()
+        Next
+        Dim names = Find(Of ComboBox)(vg, "ComboTimingData").Items.Cast(Of String)().ToArray()
+        Assert.Equal({names, names}, listed)
+    End Sub
+
+    <Fact>
     Public Sub V5_TimingEditRestoresARejectedFieldAndOkKeepsTheChangedTimingAsANewEntry()
         Start()
         Dim n = Sent().Length
@@ -214,11 +226,11 @@ Public Class VGControlTests
     End Sub
 
     ''' <summary>
-    ''' A device answering twice through a FIFO named COM1: each readData returns the next answer,
-    ''' the second only once it has arrived.
+    ''' A device answering twice through a FIFO named COM1, the first answer in two pieces: each
+    ''' readData returns the next whole answer (up to its CR LF), the second only once it has arrived.
     ''' </summary>
     <Fact>
-    Public Sub ReadDataReturnsEachReplyInTurn()
+    Public Sub ReadDataReturnsEachWholeReplyInTurn()
         Dim fifo = Path.Combine(dir, "COM1")
         Process.Start("mkfifo", fifo).WaitForExit()
         Dim device As FileStream = Nothing
@@ -231,13 +243,14 @@ Public Class VGControlTests
                          device.Flush()
                      End Sub
         Try
-            answer("OK1" & vbCr)
+            answer("OK,")
+            Task.Delay(300).ContinueWith(Sub(t) answer("1.0" & vbCrLf))
             Dim first = "", second = ""
             RsCom.readData(2, first)
-            Task.Delay(300).ContinueWith(Sub(t) answer("OK2" & vbCr))
+            Task.Delay(300).ContinueWith(Sub(t) answer("OK00" & vbCrLf))
             RsCom.readData(2, second)
-            Assert.Equal("OK1" & vbCr, first)
-            Assert.Equal("OK2" & vbCr, second)
+            Assert.Equal("OK,1.0" & vbCrLf, first)
+            Assert.Equal("OK00" & vbCrLf, second)
         Finally
             RsCom.comFrm.Close()
             device.Close()
