@@ -193,8 +193,8 @@ Module Ca200Sample
 								typCurrentRefereceData.sRefLv)
 		CaCal.setFormInitialized(False)
 
-		' DoEvents keeps window messages flowing while waiting. There is no timeout; on failure,
-		' ThreadTask ends the program instead.
+		' DoEvents keeps window messages flowing while waiting. There is no timeout; on a failure
+		' that is not retried, ThreadTask ends the program instead.
 		Do While Not zeroCalThreadDone
             System.Windows.Forms.Application.DoEvents()
         Loop
@@ -254,6 +254,7 @@ BARMAIN_ERROR:
 		Select Case answer
 			Case MsgBoxResult.Retry
 				'Retry
+				Resume
 			Case Else
 				'Cancel
         End Select
@@ -284,6 +285,7 @@ BARTHREAD_ERROR:
         Select Case answer
             Case MsgBoxResult.Retry
                 'Retry
+                Resume
             Case Else
                 'Cancel
         End Select

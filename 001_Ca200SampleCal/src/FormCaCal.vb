@@ -319,8 +319,8 @@ ErrHandler:
 	End Sub
 
 	Private Sub Command1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Command1.Click
-		' Errors are skipped, so the lines below run whatever Measure did.
-		On Error Resume Next
+		' A failed Measure is shown; HasMsrData and the values shown stay as they were.
+		On Error GoTo ErrHandler
 
 		Call Ca200Sample.objCa.Measure()
 		Ca200Sample.HasMsrData = True
@@ -330,6 +330,9 @@ ErrHandler:
 		' Lv shows one to four decimals: 12.5 → "12.5", 12.34567 → "12.3457".
 		LabelCurrentLv.Text = (Ca200Sample.objProbe.Lv).ToString("0.0###")
 
+		Exit Sub
+ErrHandler: 
+		Call MsgBox("Error from Ca200Sample_Cal" & vbLf & vbCr & Err.Description)
 	End Sub
 
 	''' <summary>
@@ -395,7 +398,7 @@ ErrHandler2:
 
 	''' <summary>
 	''' Writes probe memory to the file and checks it afterwards. A negative CheckCalData result
-	''' only shows a message; the file stays written.
+	''' only shows a message; the file stays written. A failed write or check shows its error.
 	''' </summary>
 	Private Sub CommandSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CommandSave.Click
 		Dim FName As String
@@ -420,6 +423,8 @@ ErrHandler2:
 
         success = Dir(FName, CType(-1, FileAttribute))
 
+        On Error GoTo ErrHandler
+
 	    Call Ca200Sample.objMemory.CopyToFile(Ca200Sample.objProbe.Number, FName)
 		Result = Ca200Sample.objMemory.CheckCalData(1, FName)
 		If Result < 0 Then
@@ -427,6 +432,9 @@ ErrHandler2:
 		End If
 		Call UpdateMemoryInfo()
 
+		Exit Sub
+ErrHandler: 
+		Call MsgBox("Error from Ca200Sample_Cal" & vbLf & vbCr & Err.Description)
 	End Sub
 
 	Private Sub FormCaCal_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
@@ -1183,11 +1191,11 @@ ErrHandler:
 
     ''' <summary>
     ''' Stores into the slot named by the caption; any caption other than red, green or blue means
-    ''' white (slot 3). Blank text keeps the previous value. CSng parses with the current culture,
-    ''' matching the separator KeyPress accepts.
+    ''' white (slot 3). Blank text, or text that is no number such as "." or "1.2.", keeps the
+    ''' previous value. CSng parses with the current culture, matching the separator KeyPress accepts.
     ''' </summary>
     Private Sub TextCurrentLv_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextCurrentLv.Leave
-        If Trim(TextCurrentLv.Text) = "" Then Exit Sub
+        If Not IsNumeric(TextCurrentLv.Text) Then Exit Sub
         Select Case FrameCurrentCSData.Text
             Case MSG_RED_DATA
                 typUserCalData(0).sRefLv = CSng(TextCurrentLv.Text)
@@ -1230,7 +1238,7 @@ ErrHandler:
     End Sub
 
     Private Sub TextCurrentx_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextCurrentx.Leave
-        If Trim(TextCurrentx.Text) = "" Then Exit Sub
+        If Not IsNumeric(TextCurrentx.Text) Then Exit Sub
         Select Case FrameCurrentCSData.Text
             Case MSG_RED_DATA
                 typUserCalData(0).sRefx = CSng(TextCurrentx.Text)
@@ -1273,7 +1281,7 @@ ErrHandler:
     End Sub
 
     Private Sub TextCurrenty_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextCurrenty.Leave
-        If Trim(TextCurrenty.Text) = "" Then Exit Sub
+        If Not IsNumeric(TextCurrenty.Text) Then Exit Sub
         Select Case FrameCurrentCSData.Text
             Case MSG_RED_DATA
                 typUserCalData(0).sRefy = CSng(TextCurrenty.Text)
@@ -1682,7 +1690,8 @@ End Sub
 
     ''' <summary>
     ''' A click on a header (RowIndex -1) re-selects the previous row and leaves ListNo alone. A
-    ''' cell click sets ListNo now, but the instrument channel is switched only on mouse up.
+    ''' cell click sets ListNo now, but the instrument channel is switched only on mouse up (or when
+    ''' the pressed mouse leaves the grid).
     ''' </summary>
     Private Sub grdDataList_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles grdDataList.CellMouseDown
         cellmouseDown = True
@@ -1696,14 +1705,12 @@ End Sub
 
     ''' <summary>
     ''' When the button is pressed on a row and the mouse is dragged out, CellMouseUp never arrives,
-    ''' so the selection is pinned back to ListNo here. ListNo already holds the pressed row at this
-    ''' point, while objMemory.ChannelNO is only switched in CellMouseUp.
+    ''' so it is run here: ListNo already holds the pressed row, and CellMouseUp selects it and
+    ''' switches objMemory.ChannelNO to it.
     ''' </summary>
     Private Sub grdDataList_MouseLeave(sender As Object, e As EventArgs) Handles grdDataList.MouseLeave
         If cellmouseDown = True Then
-            cellmouseDown = False
-            grdDataList.ClearSelection()
-            grdDataList.Rows.Item(ListNo).Selected = True
+            Call grdDataList_CellMouseUp(grdDataList, Nothing)
         End If
     End Sub
 
