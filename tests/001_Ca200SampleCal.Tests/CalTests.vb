@@ -54,12 +54,19 @@ Public Class CalTests
         Return String.Join("|", Enumerable.Range(0, 8).Select(Function(c) CStr(g.Item(c, ch).Value)))
     End Function
 
-    ''' <summary>Presses and releases the mouse on the row of channel ch, as a click in the grid does.</summary>
-    Private Shared Sub Pick(f As Form, ch As Integer)
+    ''' <summary>
+    ''' Presses and releases the mouse on the row of channel ch, as a click in the grid does, or
+    ''' drags the pressed mouse out of the grid.
+    ''' </summary>
+    Private Shared Sub Pick(f As Form, ch As Integer, Optional dragOut As Boolean = False)
         Dim g = Find(Of DataGridView)(f, "grdDataList")
         Dim e As New DataGridViewCellMouseEventArgs(1, ch, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
         GetType(DataGridView).GetMethod("OnCellMouseDown", AnyMember).Invoke(g, {e})
-        GetType(DataGridView).GetMethod("OnCellMouseUp", AnyMember).Invoke(g, {e})
+        If dragOut Then
+            GetType(Control).GetMethod("OnMouseLeave", AnyMember).Invoke(g, {EventArgs.Empty})
+        Else
+            GetType(DataGridView).GetMethod("OnCellMouseUp", AnyMember).Invoke(g, {e})
+        End If
     End Sub
 
     ''' <summary>Types x, y and Lv into the boxes, then moves on with the down arrow, which keeps them.</summary>
@@ -107,12 +114,17 @@ Public Class CalTests
     End Sub
 
     <Fact>
-    Public Sub C3_MsrShowsTheReading()
-        Run(Red,
+    Public Sub C3_MsrShowsTheReadingAndAFailedOneSaysSo()
+        Dim texts = Run(Red,
             Sub(f)
                 Click(f, "Command1")
                 Assert.Equal({"0.6401", "0.3300", "21.26"}, {"LabelCurrentx", "LabelCurrenty", "LabelCurrentLv"}.Select(Function(n) Find(Of Label)(f, n).Text))
+                Click(f, "Command0Cal")
+                DirectCast(Member(Member(Program, "objCa"), "m_Readings"), IList).Clear() ' the probe stops answering
+                Click(f, "Command1")
+                Assert.False(CBool(Member(Program, "HasMsrData")))
             End Sub)
+        Assert.Contains("Error from", texts.Last())
     End Sub
 
     <Fact>
@@ -128,13 +140,16 @@ Public Class CalTests
                 Assert.True(Find(Of RadioButton)(f, "OptionRefData").Checked)
                 Pick(f, 3)
                 Assert.True(Find(Of RadioButton)(f, "OptionRefCal").Checked)
+                Pick(f, 6, dragOut:=True)
+                Assert.Equal(6, Memory().ChannelNO)
+                Assert.Equal("<CH 6>", Find(Of TextBox)(f, "TextID").Text)
             End Sub)
         Assert.Contains("[White Data Set] mode", texts(1))
         Assert.Contains("[White Cal] mode", texts(2))
     End Sub
 
     <Fact>
-    Public Sub C5_TypedReferencesAreKeptPerColourAndLettersRefused()
+    Public Sub C5_TypedReferencesAreKeptPerColourAndLettersAndBareSeparatorsRefused()
         Run(White,
             Sub(f)
                 Click(f, "DownBtn")
@@ -144,6 +159,9 @@ Public Class CalTests
                 TypeRef(f, "0.3127", "0.329", "100")
                 Assert.Equal("Red Data: 0.6400 0.3300 21.26", Boxes(f))
                 Click(f, "UpBtn")
+                Click(f, "UpBtn")
+                Assert.Equal("Blue Data: 0.1500 0.0600 7.22", Boxes(f))
+                TypeRef(f, ".", "0.0.6", "7.22") ' separators the keys let through keep the values
                 Click(f, "UpBtn")
                 Assert.Equal("Blue Data: 0.1500 0.0600 7.22", Boxes(f))
                 Dim box = Find(Of TextBox)(f, "TextCurrentx")
@@ -241,10 +259,10 @@ Public Class CalTests
     End Sub
 
     <Fact>
-    Public Sub C8_LoadBringsBackTheSavedMemory()
+    Public Sub C8_LoadBringsBackTheSavedMemoryAndAFailedSaveSaysSo()
         Dim file = Path.Combine(dir, "mem.dat")
         Dim form As Form = Nothing
-        Run(White,
+        Dim texts = Run(White,
             Sub(f)
                 form = f
                 For Each name In {"cmdDiagSave", "cmdDiagOpen"} ' the folder the user goes to
@@ -257,6 +275,13 @@ Public Class CalTests
                 Click(f, "CommandLoad")
                 Assert.Equal("SAVED", Memory().ChannelID)
                 Assert.Equal("SAVED", Row(f, 1).Split("|"c)(1))
+                Process.Start("chattr", "+i " & file).WaitForExit() ' not writable, even by root
+                DirectCast(FormType.GetProperty("cmdDiagSave").GetValue(f), SaveFileDialog).OverwritePrompt = False ' as answered Yes
+                Try
+                    Click(f, "CommandSave")
+                Finally
+                    Process.Start("chattr", "-i " & file).WaitForExit()
+                End Try
             End Sub,
             Sub(d)
                 ' Mono's file dialog: the name typed into its box, then its Save/Open button.
@@ -267,6 +292,7 @@ Public Class CalTests
                 DirectCast(field("openSaveButton").GetValue(fd), Button).PerformClick()
             End Sub)
         Assert.True(IO.File.Exists(file))
+        Assert.Contains("Cannot write", texts.Last())
     End Sub
 
     <Fact>
