@@ -1704,11 +1704,11 @@ End Sub
     End Sub
 
     ''' <summary>
-    ''' When the button is pressed on a row and the mouse is dragged out, CellMouseUp never arrives,
-    ''' so it is run here: ListNo already holds the pressed row, and CellMouseUp selects it and
-    ''' switches objMemory.ChannelNO to it.
+    ''' When the button is pressed on a row and released out of the grid, CellMouseUp never arrives,
+    ''' so it is run here on that release (MouseUp) or when the mouse leaves: ListNo already holds the
+    ''' pressed row, and CellMouseUp selects it and switches objMemory.ChannelNO to it.
     ''' </summary>
-    Private Sub grdDataList_MouseLeave(sender As Object, e As EventArgs) Handles grdDataList.MouseLeave
+    Private Sub grdDataList_MouseLeave(sender As Object, e As EventArgs) Handles grdDataList.MouseLeave, grdDataList.MouseUp
         If cellmouseDown = True Then
             Call grdDataList_CellMouseUp(grdDataList, Nothing)
         End If
