@@ -56,14 +56,14 @@ Public Class CalTests
 
     ''' <summary>
     ''' Presses and releases the mouse on the row of channel ch, as a click in the grid does, or
-    ''' drags the pressed mouse out of the grid.
+    ''' releases it out of the grid.
     ''' </summary>
     Private Shared Sub Pick(f As Form, ch As Integer, Optional dragOut As Boolean = False)
         Dim g = Find(Of DataGridView)(f, "grdDataList")
         Dim e As New DataGridViewCellMouseEventArgs(1, ch, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
         GetType(DataGridView).GetMethod("OnCellMouseDown", AnyMember).Invoke(g, {e})
         If dragOut Then
-            GetType(Control).GetMethod("OnMouseLeave", AnyMember).Invoke(g, {EventArgs.Empty})
+            GetType(DataGridView).GetMethod("OnMouseUp", AnyMember).Invoke(g, {New MouseEventArgs(MouseButtons.Left, 1, -20, -20, 0)})
         Else
             GetType(DataGridView).GetMethod("OnCellMouseUp", AnyMember).Invoke(g, {e})
         End If
