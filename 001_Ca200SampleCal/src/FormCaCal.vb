@@ -1690,8 +1690,8 @@ End Sub
 
     ''' <summary>
     ''' A click on a header (RowIndex -1) re-selects the previous row and leaves ListNo alone. A
-    ''' cell click sets ListNo now, but the instrument channel is switched only on mouse up (or when
-    ''' the pressed mouse leaves the grid).
+    ''' cell click sets ListNo now, but the instrument channel is switched only on mouse up (in the
+    ''' grid or out of it).
     ''' </summary>
     Private Sub grdDataList_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles grdDataList.CellMouseDown
         cellmouseDown = True
