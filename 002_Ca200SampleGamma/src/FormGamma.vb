@@ -684,7 +684,8 @@ ExceptionFailControl:
         If Ca200Sample.FormVisibleFlg = True Then
             FormWinPtn.Close()
         End If
-        End
+        ' A hidden form stays loaded; only the END close ends the program.
+        If Not Cancel Then End
         eventArgs.Cancel = Cancel
 
     End Sub
