@@ -333,8 +333,7 @@ ExceptionFailControl:
         ' strPath holds the list delimiter, not a path.
         strPath = getCsvDelimiter()
 
-        ' From here on, any failure in the dialog or file calls is skipped silently and the next
-        ' statement runs.
+        ' Up to the file's opening, any failure is skipped silently and the next statement runs.
         On Error Resume Next
 
         'Save as Dialog
@@ -357,6 +356,9 @@ ExceptionFailControl:
 
         'get free
         intFileNo = FreeFile()
+
+        ' A file that cannot be opened or written (locked, read-only) is reported.
+        On Error GoTo SaveError
 
         'Open the file 
         FileOpen(intFileNo, fullFilePath, OpenMode.Output, OpenAccess.Write, OpenShare.Shared)
@@ -421,6 +423,11 @@ ExceptionFailControl:
         Next j
 
 
+        FileClose(intFileNo)
+        Exit Sub
+
+SaveError:
+        MsgBox("Error from " & myErrorID & vbLf & vbCr & Err.Description)
         FileClose(intFileNo)
     End Sub
 
