@@ -174,12 +174,12 @@ ExceptionFailControl:
     End Function
 
     ''' <summary>
-    ''' Scans rows 0 to 299 and columns 0 to 3 of Mydata. Infinities and NaN from a zero divisor in
-    ''' the normalisation are replaced with 1 or 0.
+    ''' Scans rows 0 to 299 and columns 1 to 4 (red, green, blue, white) of Mydata. Infinities
+    ''' and NaN from a zero divisor in the normalisation are replaced with 1 or 0.
     ''' </summary>
     Sub LimitMydata()
         'CaXYZ data 
-        For j As Integer = 0 To 4 - 1
+        For j As Integer = 1 To 4
             For i As Integer = 0 To 299
                 'validate Data 
                 If Double.IsPositiveInfinity(Me.Mydata(i, j)) Then
