@@ -460,6 +460,7 @@ SaveError:
                 SelectDataName = "COLOR"
         End Select
 
+        Me.grdDataList.Rows.Clear()
         Call GridInit()
         System.Windows.Forms.Application.DoEvents()
     End Sub
