@@ -27,6 +27,8 @@ Public Class GammaRun
     Public ReadOnly Sent As New Dictionary(Of String, String())
     Public ReadOnly Texts As New Dictionary(Of String, String)
     Public ReadOnly PatternColours As New List(Of Color)
+    ''' <summary>The name the next save dialog is given; answered once, then Nothing.</summary>
+    Private saveAs As String
 
     ''' <summary>The reading of colour c (0 R, 1 G, 2 B, 3 W) at a video level: X Y Z.</summary>
     Public Shared Function Reading(c As Integer, level As Integer) As Double()
@@ -103,7 +105,7 @@ Public Class GammaRun
                                End Try
                                f.Dispose()
                            End Sub
-        Dim dialogs As Dialogs = Nothing, saved As Boolean
+        Dim dialogs As Dialogs = Nothing
         Dim answer = Sub(g As Form)
                          ' A message box's text holds its button, message and caption.
                          Dim message = String.Join(" ", dialogs.Texts.Last().Replace("Ca200SampleGamma", "").Split({" "c}, StringSplitOptions.RemoveEmptyEntries).Skip(1))
@@ -115,10 +117,10 @@ Public Class GammaRun
                          If job = "Stop" AndAlso g.Text <> "Save As" Then stopper.Start()
                          If g.Text <> "Save As" Then g.DialogResult = DialogResult.OK : Exit Sub
                          ' Answered once: the dialog may still be up at the next tick.
-                         If saved Then Exit Sub
-                         saved = True
+                         If saveAs Is Nothing Then Exit Sub
                          Dim all = Descendants(g)
-                         all.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.Text = "").Text = Path.Combine(Dir, "gamma.txt")
+                         all.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.Text = "").Text = Path.Combine(Dir, saveAs)
+                         saveAs = Nothing
                          all.OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick()
                      End Sub
         dialogs = New Dialogs(DialogResult.OK, answer)
@@ -184,7 +186,14 @@ Public Class GammaRun
         [next]("G5")
         ' Mono's dialog opens in the folder it last showed, which need not exist.
         f.cmdDiagSave.InitialDirectory = Dir
+        saveAs = "gamma.txt"
         f.CommandSave.PerformClick()
+        [next]("G5 locked")
+        ' Another program holds the chosen file.
+        Using lock As New FileStream(Path.Combine(Dir, "locked.csv"), FileMode.Create, FileAccess.ReadWrite, FileShare.None)
+            saveAs = "locked.txt"
+            f.CommandSave.PerformClick()
+        End Using
         [next]("G6")
         Dim views As New List(Of String)
         For i = 1 To 4
@@ -215,6 +224,11 @@ Public Class GammaRun
         Measure(f, 32)
         Seen("Stop grid") = Grid(f)
         Seen("Stop state") = {f.CommandMeasure.Enabled, f.CommandStop.Enabled, f.cmdWin.Enabled}
+        [next]("Close")
+        ' Closed before Main has marked it "END" (during setup): hidden, the program goes on.
+        f.Tag = ""
+        f.Close()
+        Seen("Close") = {f.Visible, f.IsDisposed}
         [next]("End")
     End Sub
 
@@ -312,6 +326,11 @@ Public Class GammaTests
     End Sub
 
     <Fact>
+    Public Sub G5_ALockedFileIsReported()
+        Assert.Contains("Error from Ca200Sample_Gamma", run.Texts("G5 locked"))
+    End Sub
+
+    <Fact>
     Public Sub G6_ViewsCycleToggleAndMarkTheSelectedRows()
         Assert.Equal({"T:06506", "ud:0.1978", "X:95.15", "x:0.3127", "X:"}, run.Seen("G6 views"))
         Assert.Equal({True, False}, run.Seen("G6 toggle"))
@@ -330,6 +349,11 @@ Public Class GammaTests
     <Fact>
     Public Sub K2_CaSettingsUpdateReachesTheForm()
         Assert.Equal("0.3 0.31 120", run.Seen("K2"))
+    End Sub
+
+    <Fact>
+    Public Sub ClosingBeforeSetupHidesTheFormAndTheProgramGoesOn()
+        Assert.Equal({False, False}, run.Seen("Close"))
     End Sub
 End Class
 
