@@ -149,14 +149,15 @@ Partial Public Class CaControl
 
 #Region "CaInitialize"
     ''' <summary>
-    ''' Builds a new dialog on every call and fills it from the cached fields, not from the
-    ''' instrument. Call UpdateCaInfo first to refresh those fields.
+    ''' Builds a new dialog on every call, disposing the one before, and fills it from the cached
+    ''' fields, not from the instrument. Call UpdateCaInfo first to refresh those fields.
     ''' </summary>
     Private Sub CaInitialize()
         Dim lStr0 As Integer
         Dim iCount As Short
         Dim strChannelID As String
 
+        If Not frmCaSetting Is Nothing Then frmCaSetting.Dispose()
         frmCaSetting = New FormCaSetting
 
         ' Set Display Mode
@@ -458,15 +459,16 @@ Partial Public Class CaControl
                 End Select
                 If flag Then
                     ' The text box is converted for every mode here, so a change of the frequency
-                    ' alone also counts as a change.
-                    If lSyncMode <> intCount Or CSng(.TextVsync.Text) <> sSyncMode Then
+                    ' alone also counts as a change. An empty box counts as one too, and INT then
+                    ' sends 60.
+                    If lSyncMode <> intCount OrElse .TextVsync.Text = "" OrElse CSng(.TextVsync.Text) <> sSyncMode Then
                         If intCount = SYNC_INT Then
                             If .TextVsync.Text = "" Then
                                 sNewSyncMode = 60
                             Else
                                 sNewSyncMode = CSng(.TextVsync.Text)
                             End If
-                            sSyncMode = CSng(.TextVsync.Text)
+                            sSyncMode = sNewSyncMode
                         Else
                             ' Fixed sync modes send their own index as the sync value, e.g. PAL
                             ' sends 1.0.
@@ -639,9 +641,9 @@ Err:
         ' Ca, Probe and Memory have all been assigned. Until then, a click just retries that
         ' update.
         If bInitialized Then
-            frmCaSetting.SetCaObject(objCa, objProbe, objMemory)
             UpdateCaInfo()
             CaInitialize()
+            frmCaSetting.SetCaObject(objCa, objProbe, objMemory)
             frmCaSetting.SetInitialized(True)
             frmCaSetting.Tag = "NOT END"
             frmCaSetting.ComboMemoryIDVal.Enabled = True
@@ -795,6 +797,9 @@ Err:
 
         Dim SettingData(100) As String
         Dim DataName(100) As String
+        ' Fractions are written with a point in any culture: a comma would split the field, and
+        ' Load_Renamed's Input reads a point.
+        Dim inv As System.Globalization.CultureInfo = System.Globalization.CultureInfo.InvariantCulture
 
         If bInitialized = False Then
             ' Before the dialog has been initialised, the current channel ID is saved as empty.
@@ -833,25 +838,25 @@ Err:
         objWriter.Write( _
         """" & strDataName & """," & _
         lDisplayMode & "," & _
-        sSyncMode & "," & _
+        sSyncMode.ToString(inv) & "," & _
         lSyncMode & "," & _
         lAveragingMode & "," & _
         lBrightnessUnit & "," & _
         lDisplayDigits & "," & _
-        sDisplayRange0 & "," & _
-        sDisplayRange1 & ",")
+        sDisplayRange0.ToString(inv) & "," & _
+        sDisplayRange1.ToString(inv) & ",")
 
         objWriter.Write( _
-        sFMADisplayRange & "," & _
+        sFMADisplayRange.ToString(inv) & "," & _
         lProbeSNO & "," & _
         lChannelNO & "," & _
         """" & strChannelID & """," & _
         lCalProbe & "," & _
         lRefProbe & "," & _
         lCalMode & "," & _
-        sRefx & "," & _
-        sRefy & "," & _
-        sRefLv & ",")
+        sRefx.ToString(inv) & "," & _
+        sRefy.ToString(inv) & "," & _
+        sRefLv.ToString(inv) & ",")
 
         For iCount = 0 To 98
             objWriter.Write("""" & astrChannelID(iCount) & """,")
