@@ -96,9 +96,9 @@ Friend Class FormCaSetting
             objCa.RemoteMode = 3
             CommandRemote.Tag = ""
         End If
-        ' A Tag of "NOT END" turns a close into a hide. The instance and its settings then survive
-        ' for the next showing.
-        If Me.Tag = "NOT END" Then
+        ' A Tag of "NOT END" turns a close into a hide, except at application exit or shutdown. The
+        ' instance and its settings then survive for the next showing.
+        If Me.Tag = "NOT END" AndAlso UnloadMode <> CloseReason.ApplicationExitCall AndAlso UnloadMode <> CloseReason.WindowsShutDown Then
             Cancel = True
             Me.Hide()
         Else
@@ -161,8 +161,9 @@ Friend Class FormCaSetting
     Private Sub TextColorRange0_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextColorRange0.Leave
         Dim message As String
         Dim fRange0 As Single
-        ' Empty input becomes "0". That is below 0.1, so it is reported and replaced by "10".
-        If TextColorRange0.Text.Trim = "" Then
+        ' Empty input, or input that is no number such as ".", becomes "0". That is below 0.1, so
+        ' it is reported and replaced by "10".
+        If TextColorRange0.Text.Trim = "" OrElse Not IsNumeric(TextColorRange0.Text) Then
             TextColorRange0.Text = "0"
         End If
         fRange0 = CSng(TextColorRange0.Text)
@@ -170,14 +171,14 @@ Friend Class FormCaSetting
         ' becomes "13".
         If fRange0 < 0.1 OrElse fRange0 >= 100 Then
             message = "(0.1<= Range <100.0)"
-            MsgBox(message, MsgBoxStyle.YesNo Or MsgBoxStyle.AbortRetryIgnore, "Setting Error")
+            MsgBox(message, MsgBoxStyle.OkOnly, "Setting Error")
             TextColorRange0.Text = "10" 'default value
             Exit Sub
         ElseIf fRange0 >= 10 AndAlso fRange0 < 100 Then
             TextColorRange0.Text = FormatNumber(fRange0, 0)
             If fRange0 <> CSng(FormatNumber(fRange0, 0)) Then
                 message = "Only Integral Number(10<= Range <100)"
-                MsgBox(message, MsgBoxStyle.YesNo Or MsgBoxStyle.AbortRetryIgnore, "Setting")
+                MsgBox(message, MsgBoxStyle.OkOnly, "Setting")
             End If
         End If
         ' Below 10 one decimal is kept, e.g. 3.14 becomes "3.1".
@@ -209,20 +210,20 @@ Friend Class FormCaSetting
     Private Sub TextColorRange1_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextColorRange1.Leave
         Dim message As String
         Dim fRange1 As Single
-        If TextColorRange1.Text.Trim = "" Then TextColorRange1.Text = "0"
+        If TextColorRange1.Text.Trim = "" OrElse Not IsNumeric(TextColorRange1.Text) Then TextColorRange1.Text = "0"
         fRange1 = CSng(TextColorRange1.Text)
         ' Same rules as TextColorRange0: 0.1 <= value < 100, whole numbers from 10 upward, and 100
         ' after rounding becomes 99.
         If fRange1 < 0.1 OrElse fRange1 >= 100 Then
             message = "(0.1<= Range <100.0)"
-            MsgBox(message, MsgBoxStyle.YesNo Or MsgBoxStyle.AbortRetryIgnore, "Setting Error")
+            MsgBox(message, MsgBoxStyle.OkOnly, "Setting Error")
             TextColorRange1.Text = "10" 'default value
             Exit Sub
         ElseIf fRange1 >= 10 AndAlso fRange1 < 100 Then
             TextColorRange1.Text = FormatNumber(fRange1, 0)
             If fRange1 <> FormatNumber(fRange1, 0) Then
                 message = "Only Integral Number(10<= Range <100)"
-                MsgBox(message, MsgBoxStyle.YesNo Or MsgBoxStyle.AbortRetryIgnore, "Setting")
+                MsgBox(message, MsgBoxStyle.OkOnly, "Setting")
             End If
         End If
         If (fRange1 < 10) Then
@@ -251,18 +252,18 @@ Friend Class FormCaSetting
     Private Sub TextFlickerRange_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextFlickerRange.Leave
         Dim message As String
         Dim fRangeF As Single
-        If TextFlickerRange.Text.Trim = "" Then TextFlickerRange.Text = "0"
+        If TextFlickerRange.Text.Trim = "" OrElse Not IsNumeric(TextFlickerRange.Text) Then TextFlickerRange.Text = "0"
         fRangeF = CSng(TextFlickerRange.Text)
         ' Same rules as the colour ranges, applied to the flicker range.
         If fRangeF < 0.1 OrElse fRangeF >= 100 Then
             message = "(0.1<= Range <100.0)"
-            MsgBox(message, MsgBoxStyle.YesNo Or MsgBoxStyle.AbortRetryIgnore, "Setting Error")
+            MsgBox(message, MsgBoxStyle.OkOnly, "Setting Error")
             TextFlickerRange.Text = "10" 'default value
             Exit Sub
         ElseIf (fRangeF >= 10 AndAlso fRangeF < 100) Then
             If fRangeF <> CSng(FormatNumber(fRangeF, 0)) Then
                 message = "Only Integral Number(10<= Range <100)"
-                MsgBox(message, MsgBoxStyle.YesNo Or MsgBoxStyle.AbortRetryIgnore, "Setting")
+                MsgBox(message, MsgBoxStyle.OkOnly, "Setting")
             End If
         End If
         If (fRangeF < 10) Then
@@ -298,12 +299,13 @@ Friend Class FormCaSetting
         If TextVsync.Text.Trim = "" Then '60.0 default
             TextVsync.Text = Val("60.0")
         End If
-        fRangeVsyncF = Val(TextVsync.Text)
-        ' Vsync range is 40 to 200 inclusive. A value out of range is reported and reset to 60. A
-        ' valid value is shown with one decimal, e.g. 59.94 becomes "59.9".
+        If IsNumeric(TextVsync.Text) Then fRangeVsyncF = CSng(TextVsync.Text)
+        ' Vsync range is 40 to 200 inclusive. A value out of range, or text that is no number such
+        ' as "60.5.3", is reported and reset to 60. A valid value is shown with one decimal, e.g.
+        ' 59.94 becomes "59.9".
         If fRangeVsyncF < 40 OrElse fRangeVsyncF > 200 Then
             message = "(40.0 <= Vsync <=200.0)"
-            MsgBox(message, MsgBoxStyle.YesNo Or MsgBoxStyle.AbortRetryIgnore, "Setting Error")
+            MsgBox(message, MsgBoxStyle.OkOnly, "Setting Error")
             TextVsync.Text = Val("60.0") 'default value
             Exit Sub
         Else
