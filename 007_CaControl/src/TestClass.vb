@@ -182,6 +182,9 @@ Public Module TestClass
         Form1.UpdateCaInfo()    'control update
         Form1.UpdateMemoryInfo()
 
+        ' Shows the form; main returns when it is closed.
+        System.Windows.Forms.Application.Run(Form1)
+
     End Sub
     '■Use-example end■///////////////////////////////////////////////////////////////////////////////////////////////////
 
