@@ -45,6 +45,40 @@ Public Class CaControlTests
         Return panel
     End Function
 
+    ''' <summary>
+    ''' Opens the dialog with the panel's button, hands it to edit, then closes it; the message boxes
+    ''' that edit opens are answered OK (by a timer of their own: Mono fires no timer whose tick is
+    ''' still running). Returns their texts; what edit throws is thrown here.
+    ''' </summary>
+    Private Function EditSettings(panel As CaControl, edit As Action(Of Form)) As String
+        Dim failure As Exception = Nothing
+        Dim texts = ""
+        Using d As New Dialogs(act:=Sub(f)
+                                       Using boxes As New Dialogs(act:=Sub(b) If b IsNot f Then b.DialogResult = DialogResult.OK)
+                                           Try
+                                               edit(f)
+                                           Catch ex As Exception
+                                               failure = ex
+                                           End Try
+                                           texts = boxes.AllText
+                                       End Using
+                                       f.Close()
+                                   End Sub)
+            Find(Of Button)(panel, "CommandCaSetting").PerformClick()
+        End Using
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+        Return texts
+    End Function
+
+    ''' <summary>Types text into the dialog's box and leaves it for the Set Mode button.</summary>
+    Private Function TypeAndLeave(f As Form, box As String, text As String) As String
+        Dim t = Find(Of TextBox)(f, box)
+        t.Focus()
+        t.Text = text
+        Find(Of Button)(f, "CommandSet").Focus()
+        Return t.Text
+    End Function
+
     ''' <summary>The data row Save writes, split into fields.</summary>
     Private Function SavedRow() As String()
         Return File.ReadAllLines(IniPath)(1).Split(","c)
@@ -128,5 +162,52 @@ Public Class CaControlTests
         panel.Save("SYNC")
         Dim row = SavedRow()
         Assert.Equal({"59.94", "4"}, {row(2), row(3)})
+    End Sub
+
+    <Fact>
+    Public Sub K2_ARangeThatIsNoNumberIsReportedAndReset()
+        Dim panel = Hosted()
+        panel.UpdateCaInfo()
+        Dim shown As New List(Of String)
+        Dim texts = EditSettings(panel, Sub(f)
+                                            For Each box In {"TextColorRange0", "TextColorRange1", "TextFlickerRange"}
+                                                shown.Add(TypeAndLeave(f, box, "."))
+                                            Next
+                                        End Sub)
+        Assert.Equal({"10", "10", "10"}, shown)
+        Assert.Equal(3, Split(texts, "(0.1<= Range <100.0)").Length - 1)
+    End Sub
+
+    <Fact>
+    Public Sub K2_AVsyncWithTwoPointsIsReportedAndResetTo60()
+        Dim panel = Hosted()
+        panel.UpdateCaInfo()
+        Dim shown = ""
+        Dim texts = EditSettings(panel, Sub(f)
+                                            Find(Of RadioButton)(f, "_OptionSyncMode_4").Checked = True
+                                            shown = TypeAndLeave(f, "TextVsync", "60.5.3")
+                                            Find(Of Button)(f, "CommandSet").PerformClick()
+                                        End Sub)
+        Assert.Equal("60", shown)
+        Assert.Contains("(40.0 <= Vsync <=200.0)", texts)
+        Assert.Equal(60, ca.SyncMode)
+    End Sub
+
+    <Fact>
+    Public Sub K1_ACommaCultureSavesFractionsThatLoadReadsBack()
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            ca.SyncMode = 59.94F
+            Dim panel = Hosted()
+            panel.UpdateCaInfo()
+            panel.Save("SYNC")
+            Assert.Equal(119, SavedRow().Length)
+            ca.SyncMode = 1
+            panel.Load_Renamed("SYNC")
+            Assert.Equal(59.94F, ca.SyncMode)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
     End Sub
 End Class
