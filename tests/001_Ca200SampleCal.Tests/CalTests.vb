@@ -87,7 +87,7 @@ Public Class CalTests
     End Function
 
     <Fact>
-    Public Sub C1_StartShowsTheChannelGridAndTheCaPanel()
+    Public Sub StartShowsTheChannelGridAndTheCaPanel()
         Dim texts = Run(White,
             Sub(f)
                 Assert.Equal(100, Find(Of DataGridView)(f, "grdDataList").Rows.Count)
@@ -102,7 +102,7 @@ Public Class CalTests
     End Sub
 
     <Fact>
-    Public Sub C2_ZeroCalMarksThatNoReadingIsHeld()
+    Public Sub ZeroCalMarksThatNoReadingIsHeld()
         Dim texts = Run(White,
             Sub(f)
                 Click(f, "Command1")
@@ -114,7 +114,7 @@ Public Class CalTests
     End Sub
 
     <Fact>
-    Public Sub C3_MsrShowsTheReadingAndAFailedOneSaysSo()
+    Public Sub MsrShowsTheReadingAndAFailedOneSaysSo()
         Dim texts = Run(Red,
             Sub(f)
                 Click(f, "Command1")
@@ -128,7 +128,7 @@ Public Class CalTests
     End Sub
 
     <Fact>
-    Public Sub C4_ChoosingARowMovesTheChannelAndTheIdBox()
+    Public Sub ChoosingARowMovesTheChannelAndTheIdBox()
         Dim texts = Run(White,
             Sub(f)
                 Pick(f, 7)
@@ -149,7 +149,7 @@ Public Class CalTests
     End Sub
 
     <Fact>
-    Public Sub C5_TypedReferencesAreKeptPerColourAndLettersAndBareSeparatorsRefused()
+    Public Sub TypedReferencesAreKeptPerColourAndLettersAndBareSeparatorsRefused()
         Run(White,
             Sub(f)
                 Click(f, "DownBtn")
@@ -178,7 +178,7 @@ Public Class CalTests
     End Sub
 
     <Fact>
-    Public Sub C6_Cs1000MsrFillsTheFourColours()
+    Public Sub Cs1000MsrFillsTheFourColours()
         File.WriteAllText("cs.txt", RGBW)
         Dim psi As New ProcessStartInfo("socat", "pty,link=COM1,raw,echo=0 ""EXEC:mono " & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "CS1000.exe") & """") With {.UseShellExecute = False, .WorkingDirectory = dir}
         psi.EnvironmentVariables("CS1000_READINGS") = Path.Combine(dir, "cs.txt")
@@ -201,7 +201,7 @@ Public Class CalTests
     End Sub
 
     <Fact>
-    Public Sub C6_WithoutTheDeviceCs1000UseIsTurnedOff()
+    Public Sub WithoutTheDeviceCs1000UseIsTurnedOff()
         Dim texts = Run(White,
             Sub(f)
                 Find(Of CheckBox)(f, "CheckCS1000Cal").CheckState = CheckState.Checked
@@ -213,7 +213,7 @@ Public Class CalTests
     End Sub
 
     <Fact>
-    Public Sub C7_UserCalAndWhiteCalSetTheChannelAndAnInvalidWhiteDoesNothing()
+    Public Sub UserCalAndWhiteCalSetTheChannelAndAnInvalidWhiteDoesNothing()
         Dim texts = Run(RGBW,
             Sub(f)
                 Click(f, "DownBtn")
@@ -237,7 +237,7 @@ Public Class CalTests
     End Sub
 
     <Fact>
-    Public Sub C7_WhiteSetWhiteDataSetAndIdSetSetTheChannel()
+    Public Sub WhiteSetWhiteDataSetAndIdSetSetTheChannel()
         Run(Red,
             Sub(f)
                 Pick(f, 3)
@@ -259,7 +259,7 @@ Public Class CalTests
     End Sub
 
     <Fact>
-    Public Sub C8_LoadBringsBackTheSavedMemoryAndAFailedSaveSaysSo()
+    Public Sub LoadBringsBackTheSavedMemoryAndAFailedSaveSaysSo()
         Dim file = Path.Combine(dir, "mem.dat")
         Dim form As Form = Nothing
         Dim texts = Run(White,
@@ -296,13 +296,13 @@ Public Class CalTests
     End Sub
 
     <Fact>
-    Public Sub C9_ClosingSetsRemoteModeOff()
+    Public Sub ClosingSetsRemoteModeOff()
         Run(White, Sub(f) Assert.NotEqual(0, Member(Program, "objCa").RemoteMode))
         Assert.Equal(0, Member(Program, "objCa").RemoteMode)
     End Sub
 
     <Fact>
-    Public Sub K2_ANewStandardFromTheCaPanelReloadsTheGrid()
+    Public Sub ANewStandardFromTheCaPanelReloadsTheGrid()
         Run(White,
             Sub(f)
                 Click(f, "CommandCaSetting")
