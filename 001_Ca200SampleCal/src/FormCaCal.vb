@@ -102,52 +102,52 @@ Friend Class FormCaCal
                     ' from 91 to 97, show as User Matrix. A code not listed leaves the cell
                     ' unchanged.
                     Select Case .lCalMode
-                        Case 0 'ictJalnevoA
+                        Case CAL_A 'ictJalnevoA
                             grdDataList.Item(4, i).Value = "Jalnevo A"
-                        Case 1 'ictJalnevoD65
+                        Case CAL_D65 'ictJalnevoD65
                             grdDataList.Item(4, i).Value = "Jalnevo 65K"
-                        Case 2 'ictJalnevoD93
+                        Case CAL_9300 'ictJalnevoD93
                             grdDataList.Item(4, i).Value = "Jalnevo 93K"
-                        Case 10 'ictUserWhite
+                        Case CAL_WHITE 'ictUserWhite
                             grdDataList.Item(4, i).Value = "User White"
-                        Case 20 'ictUserWhite
+                        Case CAL_WHITE_NEW 'ictUserWhite
                             grdDataList.Item(4, i).Value = "User White"
-                        Case 11 'ictUserMatrix
+                        Case CAL_MATRIX 'ictUserMatrix
                             grdDataList.Item(4, i).Value = "User Matrix"
-                        Case 21 'ictUserMatrix
-                            grdDataList.Item(4, i).Value = "User Matrix"
-
-                        Case 30 'narrow
-                            grdDataList.Item(4, i).Value = "User White"
-                        Case 31 'narrow
+                        Case CAL_MATRIX_NEW 'ictUserMatrix
                             grdDataList.Item(4, i).Value = "User Matrix"
 
-                        Case 50 'narrow
+                        Case CAL_WHITE_I 'narrow
                             grdDataList.Item(4, i).Value = "User White"
-                        Case 51 'narrow
+                        Case CAL_MATRIX_I 'narrow
                             grdDataList.Item(4, i).Value = "User Matrix"
 
-                        Case 60 'narrow
+                        Case CAL_WHITE_U 'narrow
                             grdDataList.Item(4, i).Value = "User White"
-                        Case 61 'narrow
+                        Case CAL_MATRIX_U 'narrow
+                            grdDataList.Item(4, i).Value = "User Matrix"
+
+                        Case CAL_WHITE_SU 'narrow
+                            grdDataList.Item(4, i).Value = "User White"
+                        Case CAL_MATRIX_SU 'narrow
                             grdDataList.Item(4, i).Value = "User Matrix"
 
 
-                        Case 90 'wide
+                        Case CAL_WHITE_310F27 'wide
                             grdDataList.Item(4, i).Value = "User White"
-                        Case 91 'wide
+                        Case CAL_MATRIX_310F27 'wide
                             grdDataList.Item(4, i).Value = "User Matrix"
-                        Case 92 'wide
+                        Case CAL_WHITE_310F10 'wide
                             grdDataList.Item(4, i).Value = "User White"
-                        Case 93 'wide
+                        Case CAL_MATRIX_310F10 'wide
                             grdDataList.Item(4, i).Value = "User Matrix"
-                        Case 94 'wide
+                        Case CAL_WHITE_310U27 'wide
                             grdDataList.Item(4, i).Value = "User White"
-                        Case 95 'wide
+                        Case CAL_MATRIX_310U27 'wide
                             grdDataList.Item(4, i).Value = "User Matrix"
-                        Case 96 'wide
+                        Case CAL_WHITE_310U10 'wide
                             grdDataList.Item(4, i).Value = "User White"
-                        Case 97 'wide
+                        Case CAL_MATRIX_310U10 'wide
                             grdDataList.Item(4, i).Value = "User Matrix"
 
                     End Select
@@ -502,50 +502,50 @@ ErrHandler:
                     grdDataList.Item(3, i).Value = .lRefProbeSNO.ToString
 
                     Select Case .lCalMode
-                        Case 0 'ictJalnevoA
+                        Case CAL_A 'ictJalnevoA
                             grdDataList.Item(4, i).Value = "Jalnevo A"
-                        Case 1 'ictJalnevoD65
+                        Case CAL_D65 'ictJalnevoD65
                             grdDataList.Item(4, i).Value = "Jalnevo 65K"
-                        Case 2 'ictJalnevoD93
+                        Case CAL_9300 'ictJalnevoD93
                             grdDataList.Item(4, i).Value = "Jalnevo 93K"
-                        Case 10 'ictUserWhite
+                        Case CAL_WHITE 'ictUserWhite
                             grdDataList.Item(4, i).Value = "User White"
-                        Case 20 'ictUserWhite
+                        Case CAL_WHITE_NEW 'ictUserWhite
                             grdDataList.Item(4, i).Value = "User White"
-                        Case 11 'ictUserMatrix
+                        Case CAL_MATRIX 'ictUserMatrix
                             grdDataList.Item(4, i).Value = "User Matrix"
-                        Case 21 'ictUserMatrix
-                            grdDataList.Item(4, i).Value = "User Matrix"
-
-                        Case 30 'narrow
-                            grdDataList.Item(4, i).Value = "User White"
-                        Case 31 'narrow
+                        Case CAL_MATRIX_NEW 'ictUserMatrix
                             grdDataList.Item(4, i).Value = "User Matrix"
 
-                        Case 50 'narrow
+                        Case CAL_WHITE_I 'narrow
                             grdDataList.Item(4, i).Value = "User White"
-                        Case 51 'narrow
+                        Case CAL_MATRIX_I 'narrow
                             grdDataList.Item(4, i).Value = "User Matrix"
 
-                        Case 60 'narrow
+                        Case CAL_WHITE_U 'narrow
                             grdDataList.Item(4, i).Value = "User White"
-                        Case 61 'narrow
+                        Case CAL_MATRIX_U 'narrow
+                            grdDataList.Item(4, i).Value = "User Matrix"
+
+                        Case CAL_WHITE_SU 'narrow
+                            grdDataList.Item(4, i).Value = "User White"
+                        Case CAL_MATRIX_SU 'narrow
                             grdDataList.Item(4, i).Value = "User Matrix"
 
 
-                        Case 90 'wide
+                        Case CAL_WHITE_310F27 'wide
                             grdDataList.Item(4, i).Value = "User White"
-                        Case 91 'wide
+                        Case CAL_MATRIX_310F27 'wide
                             grdDataList.Item(4, i).Value = "User Matrix"
-                        Case 92 'wide
+                        Case CAL_WHITE_310F10 'wide
                             grdDataList.Item(4, i).Value = "User White"
-                        Case 93 'wide
+                        Case CAL_MATRIX_310F10 'wide
                             grdDataList.Item(4, i).Value = "User Matrix"
-                        Case 94 'wide
+                        Case CAL_WHITE_310U27 'wide
                             grdDataList.Item(4, i).Value = "User White"
-                        Case 95 'wide
+                        Case CAL_MATRIX_310U27 'wide
                             grdDataList.Item(4, i).Value = "User Matrix"
-                        Case 96 'wide
+                        Case CAL_WHITE_310U10 'wide
                             grdDataList.Item(4, i).Value = "User White"
                         ' Here any code not listed, 97 included, shows as User Matrix. The update
                         ' event and UpdateMemoryInfo leave the cell as it was instead.
@@ -1520,52 +1520,52 @@ End Sub
         grdDataList.Item(3, ListNo).Value = atypCaCalInfo(ListNo).lRefProbeSNO.ToString
 
         Select Case atypCaCalInfo(ListNo).lCalMode
-            Case 0 'ictJalnevoA
+            Case CAL_A 'ictJalnevoA
                 grdDataList.Item(4, ListNo).Value = "Jalnevo A"
-            Case 1 'ictJalnevoD65
+            Case CAL_D65 'ictJalnevoD65
                 grdDataList.Item(4, ListNo).Value = "Jalnevo 65K"
-            Case 2 'ictJalnevoD93
+            Case CAL_9300 'ictJalnevoD93
                 grdDataList.Item(4, ListNo).Value = "Jalnevo 93K"
-            Case 10 'ictUserWhite
+            Case CAL_WHITE 'ictUserWhite
                 grdDataList.Item(4, ListNo).Value = "User White"
-            Case 20 'ictUserWhite
+            Case CAL_WHITE_NEW 'ictUserWhite
                 grdDataList.Item(4, ListNo).Value = "User White"
-            Case 11 'ictUserMatrix
+            Case CAL_MATRIX 'ictUserMatrix
                 grdDataList.Item(4, ListNo).Value = "User Matrix"
-            Case 21 'ictUserMatrix
-                grdDataList.Item(4, ListNo).Value = "User Matrix"
-
-            Case 30 'narrow
-                grdDataList.Item(4, ListNo).Value = "User White"
-            Case 31 'narrow
+            Case CAL_MATRIX_NEW 'ictUserMatrix
                 grdDataList.Item(4, ListNo).Value = "User Matrix"
 
-            Case 50 'narrow
+            Case CAL_WHITE_I 'narrow
                 grdDataList.Item(4, ListNo).Value = "User White"
-            Case 51 'narrow
+            Case CAL_MATRIX_I 'narrow
                 grdDataList.Item(4, ListNo).Value = "User Matrix"
 
-            Case 60 'narrow
+            Case CAL_WHITE_U 'narrow
                 grdDataList.Item(4, ListNo).Value = "User White"
-            Case 61 'narrow
+            Case CAL_MATRIX_U 'narrow
+                grdDataList.Item(4, ListNo).Value = "User Matrix"
+
+            Case CAL_WHITE_SU 'narrow
+                grdDataList.Item(4, ListNo).Value = "User White"
+            Case CAL_MATRIX_SU 'narrow
                 grdDataList.Item(4, ListNo).Value = "User Matrix"
 
 
-            Case 90 'wide
+            Case CAL_WHITE_310F27 'wide
                 grdDataList.Item(4, ListNo).Value = "User White"
-            Case 91 'wide
+            Case CAL_MATRIX_310F27 'wide
                 grdDataList.Item(4, ListNo).Value = "User Matrix"
-            Case 92 'wide
+            Case CAL_WHITE_310F10 'wide
                 grdDataList.Item(4, ListNo).Value = "User White"
-            Case 93 'wide
+            Case CAL_MATRIX_310F10 'wide
                 grdDataList.Item(4, ListNo).Value = "User Matrix"
-            Case 94 'wide
+            Case CAL_WHITE_310U27 'wide
                 grdDataList.Item(4, ListNo).Value = "User White"
-            Case 95 'wide
+            Case CAL_MATRIX_310U27 'wide
                 grdDataList.Item(4, ListNo).Value = "User Matrix"
-            Case 96 'wide
+            Case CAL_WHITE_310U10 'wide
                 grdDataList.Item(4, ListNo).Value = "User White"
-            Case 97 'wide
+            Case CAL_MATRIX_310U10 'wide
                 grdDataList.Item(4, ListNo).Value = "User Matrix"
 
         End Select
