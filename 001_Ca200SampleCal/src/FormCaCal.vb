@@ -737,7 +737,7 @@ EH:
 			' Each Measure is taken while the operator shows that colour, and is paired with the
 			' reference values in the matching slot.
 			Call Ca200Sample.objCa.Measure()
-			Ca200Sample.objCa.SetLvxyCalData(0, typCalData(0).sRefx, typCalData(0).sRefy, typCalData(0).sRefLv)
+			Ca200Sample.objCa.SetLvxyCalData(CLR_RED, typCalData(CLR_RED).sRefx, typCalData(CLR_RED).sRefy, typCalData(CLR_RED).sRefLv)
 
 			Result = MsgBox("Measure Green", MsgBoxStyle.OkCancel)
 			If Result = MsgBoxResult.Cancel Then
@@ -745,7 +745,7 @@ EH:
 				Exit Sub
 			End If
 			Call Ca200Sample.objCa.Measure()
-			Ca200Sample.objCa.SetLvxyCalData(1, typCalData(1).sRefx, typCalData(1).sRefy, typCalData(1).sRefLv)
+			Ca200Sample.objCa.SetLvxyCalData(CLR_GREEN, typCalData(CLR_GREEN).sRefx, typCalData(CLR_GREEN).sRefy, typCalData(CLR_GREEN).sRefLv)
 
 			Result = MsgBox("Measure Blue", MsgBoxStyle.OkCancel)
 			If Result = MsgBoxResult.Cancel Then
@@ -753,7 +753,7 @@ EH:
 				Exit Sub
 			End If
 			Call Ca200Sample.objCa.Measure()
-			Ca200Sample.objCa.SetLvxyCalData(2, typCalData(2).sRefx, typCalData(2).sRefy, typCalData(2).sRefLv)
+			Ca200Sample.objCa.SetLvxyCalData(CLR_BLUE, typCalData(CLR_BLUE).sRefx, typCalData(CLR_BLUE).sRefy, typCalData(CLR_BLUE).sRefLv)
 
 			Result = MsgBox("Measure White", MsgBoxStyle.OkCancel)
 			If Result = MsgBoxResult.Cancel Then
@@ -761,7 +761,7 @@ EH:
 				Exit Sub
 			End If
 			Call Ca200Sample.objCa.Measure()
-			Ca200Sample.objCa.SetLvxyCalData(3, typCalData(3).sRefx, typCalData(3).sRefy, typCalData(3).sRefLv)
+			Ca200Sample.objCa.SetLvxyCalData(CLR_WHITE, typCalData(CLR_WHITE).sRefx, typCalData(CLR_WHITE).sRefy, typCalData(CLR_WHITE).sRefLv)
 
 			' Enter runs only after all four slots are set; a Cancel earlier exits without it.
 			Call Ca200Sample.objCa.Enter()
@@ -790,7 +790,7 @@ EH:
 				Exit Sub
 			End If
 			Call Ca200Sample.objCa.Measure()
-			Ca200Sample.objCa.SetLvxyCalData(3, typCalData(3).sRefx, typCalData(3).sRefy, typCalData(3).sRefLv)
+			Ca200Sample.objCa.SetLvxyCalData(CLR_WHITE, typCalData(CLR_WHITE).sRefx, typCalData(CLR_WHITE).sRefy, typCalData(CLR_WHITE).sRefLv)
 			Call Ca200Sample.objCa.Enter()
 		ElseIf OptionRefSet.Checked = True Then
 			If Ca200Sample.objMemory.ChannelNO = 0 Then
@@ -816,7 +816,7 @@ EH:
                 Call MsgBox("Only For CH00")
                 Exit Sub
             End If
-            Ca200Sample.objCa.SetLvxyCalData(3, typCalData(3).sRefx, typCalData(3).sRefy, typCalData(3).sRefLv)
+            Ca200Sample.objCa.SetLvxyCalData(CLR_WHITE, typCalData(CLR_WHITE).sRefx, typCalData(CLR_WHITE).sRefy, typCalData(CLR_WHITE).sRefLv)
 
         ElseIf strID = "" Then
             Call Ca200Sample.objMemory.SetChannelID("CH" & Str(ListNo))
@@ -1198,13 +1198,13 @@ ErrHandler:
         If Not IsNumeric(TextCurrentLv.Text) Then Exit Sub
         Select Case FrameCurrentCSData.Text
             Case MSG_RED_DATA
-                typUserCalData(0).sRefLv = CSng(TextCurrentLv.Text)
+                typUserCalData(CLR_RED).sRefLv = CSng(TextCurrentLv.Text)
             Case MSG_GREEN_DATA
-                typUserCalData(1).sRefLv = CSng(TextCurrentLv.Text)
+                typUserCalData(CLR_GREEN).sRefLv = CSng(TextCurrentLv.Text)
             Case MSG_BLUE_DATA
-                typUserCalData(2).sRefLv = CSng(TextCurrentLv.Text)
+                typUserCalData(CLR_BLUE).sRefLv = CSng(TextCurrentLv.Text)
             Case Else
-                typUserCalData(3).sRefLv = CSng(TextCurrentLv.Text)
+                typUserCalData(CLR_WHITE).sRefLv = CSng(TextCurrentLv.Text)
         End Select
     End Sub
 
@@ -1241,13 +1241,13 @@ ErrHandler:
         If Not IsNumeric(TextCurrentx.Text) Then Exit Sub
         Select Case FrameCurrentCSData.Text
             Case MSG_RED_DATA
-                typUserCalData(0).sRefx = CSng(TextCurrentx.Text)
+                typUserCalData(CLR_RED).sRefx = CSng(TextCurrentx.Text)
             Case MSG_GREEN_DATA
-                typUserCalData(1).sRefx = CSng(TextCurrentx.Text)
+                typUserCalData(CLR_GREEN).sRefx = CSng(TextCurrentx.Text)
             Case MSG_BLUE_DATA
-                typUserCalData(2).sRefx = CSng(TextCurrentx.Text)
+                typUserCalData(CLR_BLUE).sRefx = CSng(TextCurrentx.Text)
             Case Else
-                typUserCalData(3).sRefx = CSng(TextCurrentx.Text)
+                typUserCalData(CLR_WHITE).sRefx = CSng(TextCurrentx.Text)
         End Select
     End Sub
 
@@ -1284,13 +1284,13 @@ ErrHandler:
         If Not IsNumeric(TextCurrenty.Text) Then Exit Sub
         Select Case FrameCurrentCSData.Text
             Case MSG_RED_DATA
-                typUserCalData(0).sRefy = CSng(TextCurrenty.Text)
+                typUserCalData(CLR_RED).sRefy = CSng(TextCurrenty.Text)
             Case MSG_GREEN_DATA
-                typUserCalData(1).sRefy = CSng(TextCurrenty.Text)
+                typUserCalData(CLR_GREEN).sRefy = CSng(TextCurrenty.Text)
             Case MSG_BLUE_DATA
-                typUserCalData(2).sRefy = CSng(TextCurrenty.Text)
+                typUserCalData(CLR_BLUE).sRefy = CSng(TextCurrenty.Text)
             Case Else
-                typUserCalData(3).sRefy = CSng(TextCurrenty.Text)
+                typUserCalData(CLR_WHITE).sRefy = CSng(TextCurrenty.Text)
         End Select
     End Sub
 
@@ -1476,10 +1476,10 @@ End Sub
             If (OptionRefCal.Checked = True) Or (OptionRefData.Checked = True) Then
                 ' Each point needs x > 0, y > 0, Lv > 0 and x + y < 1. Example: x 0.3127 and y
                 ' 0.3290 sum to 0.6417 and pass; x 0.60 and y 0.45 sum to 1.05 and fail.
-                If (typCalData(3).sRefx <= 0) Or (typCalData(3).sRefy <= 0) Or (typCalData(3).sRefLv <= 0) Then
+                If (typCalData(CLR_WHITE).sRefx <= 0) Or (typCalData(CLR_WHITE).sRefy <= 0) Or (typCalData(CLR_WHITE).sRefLv <= 0) Then
                     result = False
                 Else
-                    If typCalData(3).sRefx + typCalData(3).sRefy >= 1 Then
+                    If typCalData(CLR_WHITE).sRefx + typCalData(CLR_WHITE).sRefy >= 1 Then
                         result = False
                     Else
                         result = True
