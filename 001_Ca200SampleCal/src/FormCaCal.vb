@@ -38,7 +38,7 @@ Friend Class FormCaCal
 
     ''' <summary>
     ''' Colour indexes match the slot numbers given to SetLvxyCalData (0 red to 3 white) and the
-    ''' order of wtoInfo in CommandCsMeasure.
+    ''' order of colorName in CommandCsMeasure.
     ''' </summary>
     Private Const CLR_RED As Integer = 0
     Private Const CLR_GREEN As Integer = 1
@@ -843,7 +843,7 @@ EH:
 
     Private Sub CommandCsMeasure_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CommandCsMeasure.Click
         Dim datares As String
-        Dim wtoInfo(3) As String
+        Dim colorName(3) As String
         Dim colorNo As Integer
         Dim answer As Short, readResult As Short
         Dim SuggestTime As Short
@@ -852,10 +852,10 @@ EH:
 
         On Error GoTo ErrHandler
 
-        wtoInfo(0) = "Red"
-        wtoInfo(1) = "Green"
-        wtoInfo(2) = "Blue"
-        wtoInfo(3) = "White"
+        colorName(CLR_RED) = "Red"
+        colorName(CLR_GREEN) = "Green"
+        colorName(CLR_BLUE) = "Blue"
+        colorName(CLR_WHITE) = "White"
 
         ' Serial settings for the CS1000: port 1, 19200 baud, 8 data bits, 1 stop bit, parity
         ' value 0.
@@ -871,7 +871,7 @@ EH:
 
             ' Cancel skips only this colour; its earlier reading stays in typCSCalData and the
             ' loop goes on.
-            answer = MsgBox(wtoInfo(colorNo) & "Measure", MsgBoxStyle.OkCancel)
+            answer = MsgBox(colorName(colorNo) & "Measure", MsgBoxStyle.OkCancel)
             If answer = MsgBoxResult.Cancel Then
                 Continue For
             End If
