@@ -19,12 +19,9 @@ Module CSMain
     End Structure
 	Public Sub CS_Main()
 	End Sub
-	Public Sub AnalizeData(ByVal p0 As String)
+	Public Sub AnalizeData(ByVal onedata As String)
 		Dim i, j As Short
 		Dim a(10) As Short
-		Dim onedata As String
-
-		onedata = p0
 
 		' An empty line or one starting with "E" leaves CSdata unchanged.
 		If Left(onedata, 1) = "E" Or onedata = "" Then Exit Sub
