@@ -47,7 +47,7 @@ Module AnalogDisplay
 
 		Dim px, py As Short
 		Dim textX, textY As Integer
-		Dim neko As SolidBrush
+		Dim cellBrush As SolidBrush
 		Dim brush As SolidBrush
 
 		Dim Font As Font
@@ -310,7 +310,7 @@ Module AnalogDisplay
 				End Select
 
 				' A new brush is made and disposed for each cell, matching that cell's pen colour.
-				neko = New SolidBrush(Pen.Color)
+				cellBrush = New SolidBrush(Pen.Color)
 
 				' Cell j starts at (j*90+80)/5.95. For example, j = 8 starts at about 134.5 px and
 				' is about 11.8 px wide.
@@ -320,9 +320,9 @@ Module AnalogDisplay
 				width = 70 / twipstoPixX
 				height = 20 / twipstoPixY
 
-				graphics.FillRectangle(neko, x, y, width, height)
+				graphics.FillRectangle(cellBrush, x, y, width, height)
 
-				neko.Dispose()
+				cellBrush.Dispose()
 			Next
 		Next
 
