@@ -549,10 +549,10 @@ ErrorHandler:
             If SelectDataName <> "COLOR" Then
                 SelectDataName = "COLOR"
                 '********************************
-                If objCa.DisplayMode = 6 OrElse objCa.DisplayMode = 8 Then
+                If objCa.DisplayMode = DSP_FMA OrElse objCa.DisplayMode = DSP_JEITA Then
                     'JEITA or FMA Display Mode
                     'OptionColor_CheckedChanged is be called when changing to Color Mode from Jeita or FMA
-                    objCa.DisplayMode = 0
+                    objCa.DisplayMode = DSP_LXY
                     xyControl1.Visible = True
                     cscpanel.Show()
                     xyControl1.reDraw()
@@ -573,9 +573,9 @@ ErrorHandler:
         If eventSender.Checked Then
             If SelectDataName <> "FMA" Then
                 SelectDataName = "FMA"
-                If objCa.DisplayMode <> 6 Then
+                If objCa.DisplayMode <> DSP_FMA Then
                     '****************************
-                    objCa.DisplayMode = 6
+                    objCa.DisplayMode = DSP_FMA
                     '****************************
                 End If
                 GridInit()
@@ -599,9 +599,9 @@ ErrorHandler:
             If SelectDataName <> "JEITA" Then
                 SelectDataName = "JEITA"
                 '***************************
-                If objCa.DisplayMode <> 8 Then
+                If objCa.DisplayMode <> DSP_JEITA Then
                     '***************************
-                    objCa.DisplayMode = 8
+                    objCa.DisplayMode = DSP_JEITA
 
                 End If
                 GridInit()
