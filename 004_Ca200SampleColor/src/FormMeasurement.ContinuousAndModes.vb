@@ -500,8 +500,8 @@ ErrorHandler:
                 grdDataList.Rows(lCnt).Selected = True
             Next lCnt
             ' Thread and process priority are raised before the graph update.
-            SetThreadPriority(GetCurrentThread(), 2)
-            SetPriorityClass(GetCurrentProcess(), &H80)
+            SetThreadPriority(GetCurrentThread(), THREAD_PRIORITY_HIGHEST)
+            SetPriorityClass(GetCurrentProcess(), HIGH_PRIORITY_CLASS)
             xyControl1.setFastGraph(True, CurRowSelected + 1)
             xyControl1.SetVisibleFast(CurRowSelected + 1, CurRowSelectedStart + 1, ListNo)
             xyControl1.setFastGraph(False, 0)
@@ -531,8 +531,8 @@ ErrorHandler:
                     grdDataList.Rows(lCnt).Selected = True
                 Next lCnt
             End If
-            SetThreadPriority(GetCurrentThread(), 2)
-            SetPriorityClass(GetCurrentProcess(), &H80)
+            SetThreadPriority(GetCurrentThread(), THREAD_PRIORITY_HIGHEST)
+            SetPriorityClass(GetCurrentProcess(), HIGH_PRIORITY_CLASS)
             ' After the For loop, lCnt is one past the higher row. Rows 2 to 5 leave lCnt at 6, so
             ' 7 is passed here.
             xyControl1.setFastGraph(True, lCnt + 1)

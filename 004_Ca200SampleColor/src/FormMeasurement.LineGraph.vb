@@ -509,8 +509,8 @@ Partial Friend Class FormMeasurement
 
     Private Sub FormMeasurement_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
 
-        Do_Events.SetThreadPriority(Do_Events.GetCurrentThread(), 2)
-        Do_Events.SetPriorityClass(Do_Events.GetCurrentProcess(), 128)
+        Do_Events.SetThreadPriority(Do_Events.GetCurrentThread(), Do_Events.THREAD_PRIORITY_HIGHEST)
+        Do_Events.SetPriorityClass(Do_Events.GetCurrentProcess(), Do_Events.HIGH_PRIORITY_CLASS)
         ' Redrawing on each Paint restores the graph, since drawing done through CreateGraphics is
         ' erased when the form repaints.
         reDraw()
@@ -570,8 +570,8 @@ Partial Friend Class FormMeasurement
                     grdDataList.Rows(i).Selected = True
                 Next i
             End If
-            Do_Events.SetThreadPriority(Do_Events.GetCurrentThread(), 2)
-            Do_Events.SetPriorityClass(Do_Events.GetCurrentProcess(), 128)
+            Do_Events.SetThreadPriority(Do_Events.GetCurrentThread(), Do_Events.THREAD_PRIORITY_HIGHEST)
+            Do_Events.SetPriorityClass(Do_Events.GetCurrentProcess(), Do_Events.HIGH_PRIORITY_CLASS)
             xyControl1.setFastGraph(True, CurRowSelected + 1)
             xyControl1.SetVisibleFast(CurRowSelected + 1, CurRowSelectedStart + 1, ListNo)
             xyControl1.setFastGraph(False, 0)
