@@ -107,12 +107,12 @@ Partial Friend Class FormMeasurement
 			' Keeps the newest row (index ListNo - 1) in view with up to two rows above it. With
 			' ListNo 5, display starts at row 2, so rows 2 to 4 show.
 			If ListNo > 3 Then
-				grdDataList.FirstDisplayedScrollingRowIndex = CType(ListNo - 3, Integer)
+				grdDataList.FirstDisplayedScrollingRowIndex = ListNo - 3
 			Else
-				grdDataList.FirstDisplayedScrollingRowIndex = CType(0, Integer)
+				grdDataList.FirstDisplayedScrollingRowIndex = 0
 			End If
 			grdDataList.ClearSelection()
-			grdDataList.Rows(CType(ListNo - 1, Integer)).Selected = True
+			grdDataList.Rows(ListNo - 1).Selected = True
 			' Both ends of the selection point at the newest row, so a later header click
 			' reselects only that row.
 			CurRowSelected = ListNo - 1

@@ -275,14 +275,14 @@ Partial Friend Class FormMeasurement
                             ' In COLOR and FMA the axis maximum maps to 50 (top) and zero to 950
                             ' (bottom). Dividing by 4 later turns this range into 12.5 to 237.5
                             ' pixels.
-                            StepMAX = CType(950 - ((Mydata(1, k + 1) / DispMaxY(k)) * 900), Double)
-                            StepY = CType(950 - ((Mydata(2, k + 1) / DispMaxY(k)) * 900), Double)
+                            StepMAX = 950 - ((Mydata(1, k + 1) / DispMaxY(k)) * 900)
+                            StepY = 950 - ((Mydata(2, k + 1) / DispMaxY(k)) * 900)
                         Case "JEITA"
                             ' For JEITA both the value and the negative maximum are below zero, so
                             ' the ratio is positive. Zero plots at the top (50) and the maximum at
                             ' the bottom (950).
-                            StepMAX = CType(((Mydata(1, k + 1) / DispMaxY(k)) * 900) + 50, Double)
-                            StepY = CType(((Mydata(2, k + 1) / DispMaxY(k)) * 900) + 50, Double)
+                            StepMAX = ((Mydata(1, k + 1) / DispMaxY(k)) * 900) + 50
+                            StepY = ((Mydata(2, k + 1) / DispMaxY(k)) * 900) + 50
                     End Select
                     xp = CType(xPin / twipstoPixX, Single)
                     yp = CType(StepMAX / 4, Single)
@@ -294,12 +294,12 @@ Partial Friend Class FormMeasurement
                     ' at the previous end point. Inside this loop xPin and StepMAX are already in
                     ' pixels, unlike before it.
                     For j = 3 To ListNo
-                        xPin = CType((((j / ListNo * (880 + scrx)) + (60 + scrx)) / twipstoPixX), Double)
+                        xPin = (((j / ListNo * (880 + scrx)) + (60 + scrx)) / twipstoPixX)
                         Select Case SelectDataName
                             Case "COLOR", "FMA"
-                                StepMAX = CType((950 - ((Mydata(j, k + 1) / DispMaxY(k)) * 900)) / 4, Double)
+                                StepMAX = (950 - ((Mydata(j, k + 1) / DispMaxY(k)) * 900)) / 4
                             Case "JEITA"
-                                StepMAX = CType((((Mydata(j, k + 1) / DispMaxY(k)) * 900) + 50) / 4, Double)
+                                StepMAX = (((Mydata(j, k + 1) / DispMaxY(k)) * 900) + 50) / 4
                         End Select
                         xp = xp2
                         yp = yp2
@@ -407,7 +407,7 @@ Partial Friend Class FormMeasurement
         ''''''''''''''''''''''''''''''
         '    'X LABEL NUMBER
         ''''''''''''''''''''''''''''''
-        For j = 0 To j2 Step CType(DivY, Short)
+        For j = 0 To j2 Step DivY
             GData = CType((880 + scrx) / j2, Single)
             ' Because j2 equals ListNo, the label is just j. A one-digit label is moved 5 units to
             ' the right.
