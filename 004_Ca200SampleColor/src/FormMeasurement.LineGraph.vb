@@ -522,8 +522,6 @@ Partial Friend Class FormMeasurement
     End Sub
 
     Private Function isGerman() As Boolean
-        Dim curCulture As Globalization.CultureInfo
-        curCulture = Globalization.CultureInfo.CurrentCulture
         ' Only the decimal separator is checked, so any culture that uses a comma returns True.
         ' Convert.ToChar throws if the separator is not exactly one character.
         Dim myChar As Char = System.Convert.ToChar(Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
