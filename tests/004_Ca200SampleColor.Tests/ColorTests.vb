@@ -164,7 +164,7 @@ Public Class ColorTests
     End Function
 
     <Fact>
-    Public Sub M1_MainOpensTheWindowAfterTheZeroCalPrompt()
+    Public Sub MainOpensTheWindowAfterTheZeroCalPrompt()
         Dim seen As String = Nothing
         Dim closer As New Windows.Forms.Timer With {.Interval = 100}
         AddHandler closer.Tick, Sub()
@@ -189,7 +189,7 @@ Public Class ColorTests
     End Sub
 
     <Fact>
-    Public Sub M2_ZeroCalRunsTheInstrumentsZeroCalibration()
+    Public Sub ZeroCalRunsTheInstrumentsZeroCalibration()
         Open()
         Click("CommandMeasure")
         Assert.Equal(0.3127F, ca.SingleProbe.sx, 4)
@@ -198,7 +198,7 @@ Public Class ColorTests
     End Sub
 
     <Fact>
-    Public Sub M3_SingleReadingsInColorFmaAndJeita()
+    Public Sub SingleReadingsInColorFmaAndJeita()
         Open()
         Click("CommandMeasure")
         Assert.Equal({"1", "95.05", "100.00", "108.90", "0.3127", "0.3290", "100.0"}, Row(0).Take(7))
@@ -218,7 +218,7 @@ Public Class ColorTests
     End Sub
 
     <Fact>
-    Public Sub M4_ContinuousReadingsInNormalModeAndStopPartWay()
+    Public Sub ContinuousReadingsInNormalModeAndStopPartWay()
         Open()
         Continuous("3", "0", fast:=False)
         Click("CommandMeasure")
@@ -245,7 +245,7 @@ Public Class ColorTests
     End Sub
 
     <Fact>
-    Public Sub M4_FastRunReportsReadingsPerSecond()
+    Public Sub FastRunReportsReadingsPerSecond()
         Open()
         Continuous("2", "1", fast:=True)
         Using d As New Dialogs
@@ -259,7 +259,7 @@ Public Class ColorTests
     End Sub
 
     <Fact>
-    Public Sub M4_RunThatFillsAll600RowsLeavesMeasureOffUntilDataClear()
+    Public Sub RunThatFillsAll600RowsLeavesMeasureOffUntilDataClear()
         Open()
         Continuous("600", "0", fast:=True)
         Using d As New Dialogs
@@ -272,7 +272,7 @@ Public Class ColorTests
     End Sub
 
     <Fact>
-    Public Sub M5_SaveWritesTheColorCsvAndDataClearEmptiesGridAndDiagram()
+    Public Sub SaveWritesTheColorCsvAndDataClearEmptiesGridAndDiagram()
         Open()
         Click("CommandMeasure")
         Click("CommandMeasure")
@@ -313,7 +313,7 @@ Public Class ColorTests
     End Sub
 
     <Fact>
-    Public Sub M5_SaveThatCannotWriteTheFileSaysSo()
+    Public Sub SaveThatCannotWriteTheFileSaysSo()
         Open()
         Click("CommandMeasure")
         ' A folder stands where the CSV would go, so the file cannot be opened (even by root).
@@ -322,7 +322,7 @@ Public Class ColorTests
     End Sub
 
     <Fact>
-    Public Sub M6_WrongReferenceIsRefusedAndAGoodOneIsUsedForTheBars()
+    Public Sub WrongReferenceIsRefusedAndAGoodOneIsUsedForTheBars()
         Open()
         Assert.Contains("0. < x/y < 1.", Enter("_TextRefData_0", "1.5"))
         Assert.Equal("0.3127", Ctl(Of TextBox)("_TextRefData_0").Text)
@@ -365,7 +365,7 @@ Public Class ColorTests
     End Sub
 
     <Fact>
-    Public Sub M7_CurrentDataCycleGraphToggleAndGridSelection()
+    Public Sub CurrentDataCycleGraphToggleAndGridSelection()
         Open()
         For i = 1 To 3
             Click("CommandMeasure")
@@ -390,7 +390,7 @@ Public Class ColorTests
     End Sub
 
     <Fact>
-    Public Sub M7_LineGraphAxesWithADecimalCommaAndASmallLv()
+    Public Sub LineGraphAxesWithADecimalCommaAndASmallLv()
         ' Five readings of Lv 2.3: the Lv axis runs to 2.5 in steps of 0.25.
         File.WriteAllText(Path.Combine(dir, "readings.txt"), "1 2.3 1" & vbLf)
         Thread.CurrentThread.CurrentCulture = New CultureInfo("de-DE")
@@ -408,7 +408,7 @@ Public Class ColorTests
     End Sub
 
     <Fact>
-    Public Sub K2_DisplayModeChangedInTheCaDialogReachesTheForm()
+    Public Sub DisplayModeChangedInTheCaDialogReachesTheForm()
         Open()
         Dim panel As Control = Fm("objCaControl")
         Using d As New Dialogs(act:=Sub(dlg)
