@@ -175,7 +175,7 @@ Partial Friend Class FormMeasurement
         ' Sized for 601 rows by 66 columns, which covers 600 rows and the 65 JEITA columns.
         Dim strData(600, 65) As String
         Dim DataName As String
-        Dim DoQuote As String
+        Dim strCsvDelimiter As String
         Select Case SelectDataName
             Case "COLOR"
                 For i As Short = 0 To (ListNo - 1)
@@ -223,49 +223,49 @@ Partial Friend Class FormMeasurement
         ' Put Command Name
         PrintLine(lFileNo, SelectDataName)
 
-        DoQuote = getCsvDelimiter()
+        strCsvDelimiter = getCsvDelimiter()
 
         ' Put List No. of Data
         Select Case SelectDataName
             Case "COLOR"
-                Print(lFileNo, "No." & DoQuote)
-                Print(lFileNo, "X" & DoQuote)
-                Print(lFileNo, "Y" & DoQuote)
-                Print(lFileNo, "Z" & DoQuote)
-                Print(lFileNo, "x" & DoQuote)
-                Print(lFileNo, "y" & DoQuote)
-                Print(lFileNo, gstrLvOrEv & DoQuote)
-                Print(lFileNo, "ud" & DoQuote)
-                Print(lFileNo, "vd" & DoQuote)
-                Print(lFileNo, "T" & DoQuote)
-                Print(lFileNo, "duv" & DoQuote)
-                Print(lFileNo, "Date" & DoQuote)
+                Print(lFileNo, "No." & strCsvDelimiter)
+                Print(lFileNo, "X" & strCsvDelimiter)
+                Print(lFileNo, "Y" & strCsvDelimiter)
+                Print(lFileNo, "Z" & strCsvDelimiter)
+                Print(lFileNo, "x" & strCsvDelimiter)
+                Print(lFileNo, "y" & strCsvDelimiter)
+                Print(lFileNo, gstrLvOrEv & strCsvDelimiter)
+                Print(lFileNo, "ud" & strCsvDelimiter)
+                Print(lFileNo, "vd" & strCsvDelimiter)
+                Print(lFileNo, "T" & strCsvDelimiter)
+                Print(lFileNo, "duv" & strCsvDelimiter)
+                Print(lFileNo, "Date" & strCsvDelimiter)
                 PrintLine(lFileNo, "Time")
 
                 ' Put Data
                 For lRow As Short = 0 To ListNo - 1
                     ' The number is written again from the row index, so row 0 is saved as "001"
                     ' and the grid's column 0 is not read.
-                    Print(lFileNo, (lRow + 1).ToString("000") & DoQuote)
+                    Print(lFileNo, (lRow + 1).ToString("000") & strCsvDelimiter)
                     For lCol As Short = 1 To 11
-                        Print(lFileNo, strData(lRow, lCol) & DoQuote)
+                        Print(lFileNo, strData(lRow, lCol) & strCsvDelimiter)
                     Next lCol
                     ' The last column ends the line without a delimiter after it.
                     PrintLine(lFileNo, strData(lRow, 12))
                 Next lRow
 
             Case "FMA"
-                Print(lFileNo, "No" & DoQuote)
-                Print(lFileNo, SelectDataName & DoQuote)
-                Print(lFileNo, "ErrCode" & DoQuote)
-                Print(lFileNo, "Date" & DoQuote)
+                Print(lFileNo, "No" & strCsvDelimiter)
+                Print(lFileNo, SelectDataName & strCsvDelimiter)
+                Print(lFileNo, "ErrCode" & strCsvDelimiter)
+                Print(lFileNo, "Date" & strCsvDelimiter)
                 PrintLine(lFileNo, "Time")
 
                 ' Put Data
                 For lRow As Short = 0 To ListNo - 1
-                    Print(lFileNo, (lRow + 1).ToString("000") & DoQuote)
+                    Print(lFileNo, (lRow + 1).ToString("000") & strCsvDelimiter)
                     For lCol As Short = 1 To 3
-                        Print(lFileNo, strData(lRow, lCol) & DoQuote)
+                        Print(lFileNo, strData(lRow, lCol) & strCsvDelimiter)
                     Next lCol
                     PrintLine(lFileNo, strData(lRow, 4))
                 Next lRow
@@ -273,19 +273,19 @@ Partial Friend Class FormMeasurement
             Case "JEITA"
                 ' The column order matches the grid: No., JEITA, 6Hz to 65Hz, ErrCode, Date and
                 ' Time.
-                Print(lFileNo, "No." & DoQuote & SelectDataName & DoQuote)
+                Print(lFileNo, "No." & strCsvDelimiter & SelectDataName & strCsvDelimiter)
                 For lCol As Short = 6 To 65
-                    Print(lFileNo, (lCol).ToString("#0") & "Hz" & DoQuote)
+                    Print(lFileNo, (lCol).ToString("#0") & "Hz" & strCsvDelimiter)
                 Next lCol
-                Print(lFileNo, "ErrCode" & DoQuote)
-                Print(lFileNo, "Date" & DoQuote)
+                Print(lFileNo, "ErrCode" & strCsvDelimiter)
+                Print(lFileNo, "Date" & strCsvDelimiter)
                 PrintLine(lFileNo, "Time")
 
                 ' Put Data
                 For lRow As Short = 0 To ListNo - 1
-                    Print(lFileNo, (lRow + 1).ToString("000") & DoQuote)
+                    Print(lFileNo, (lRow + 1).ToString("000") & strCsvDelimiter)
                     For lCol As Short = 1 To 63
-                        Print(lFileNo, strData(lRow, lCol) & DoQuote)
+                        Print(lFileNo, strData(lRow, lCol) & strCsvDelimiter)
                     Next lCol
                     PrintLine(lFileNo, strData(lRow, 64))
                 Next lRow
