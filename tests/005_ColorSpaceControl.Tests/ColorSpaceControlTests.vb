@@ -83,7 +83,7 @@ Public Class ColorSpaceControlTests
     Private Shared ReadOnly Dark As Func(Of Color, Boolean) = Function(c) c.R < 90 AndAlso c.G < 90 AndAlso c.B < 90
 
     <Fact>
-    Public Sub X1_Form1ShowsTheDiagramWithItsSamplePoint()
+    Public Sub Form1ShowsTheDiagramWithItsSamplePoint()
         ShowForm1()
         ' (0.33, 0.45) on the 225-pixel panel, less half the 5-pixel marker.
         Dim marker = DirectCast(Member("imgMeasOK"), PictureBox())(1)
@@ -93,7 +93,7 @@ Public Class ColorSpaceControlTests
     End Sub
 
     <Fact>
-    Public Sub X2_LocusCurveAndGridSurviveRepaintsAndZoomRedrawsThem()
+    Public Sub LocusCurveAndGridSurviveRepaintsAndZoomRedrawsThem()
         ShowForm1()
         Dim before = Snap(Panel)
         ' The vertical grid line at x 0.1 is pixel 26; the locus and blackbody curve are coloured.
@@ -119,7 +119,7 @@ Public Class ColorSpaceControlTests
     End Sub
 
     <Fact>
-    Public Sub X2_PointsFromReadingsSelectionAndClear()
+    Public Sub PointsFromReadingsSelectionAndClear()
         ShowForm1()
         Dim dir = Path.Combine(Path.GetTempPath(), "xytest" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
