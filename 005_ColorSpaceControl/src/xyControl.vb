@@ -831,19 +831,19 @@ ErrTrap1:
         For mmm = LV_Init To 8
 
             Dim PosX As Single
-            Dim scrnPosY2 As Short
+            Dim scrnPosX As Short
 
             PosX = CSng(mmm * (0.1 / Magnification))
 
-            scrnPosY2 = CShort(ValToZahyoX(PosX + LV_xInit))
+            scrnPosX = CShort(ValToZahyoX(PosX + LV_xInit))
             ' The net shift is +25 × scaleX (75 - 14 - 36), or 8 pixels less at 4× and 8×, where
             ' labels have three decimals. The panel sits at 34 × scaleX, so at scale 1 a label
             ' starts about 9 pixels left of its grid line.
-            scrnPosY2 = CShort(75 * scaleX + scrnPosY2 - 14 * scaleX)
+            scrnPosX = CShort(75 * scaleX + scrnPosX - 14 * scaleX)
             If Magnification = 8 OrElse Magnification = 4 Then
-                LMOJI_ORIGINY = CSng(scrnPosY2 - 8 - 36 * scaleX)
+                LMOJI_ORIGINY = CSng(scrnPosX - 8 - 36 * scaleX)
             Else
-                LMOJI_ORIGINY = CSng(scrnPosY2 - 36 * scaleX)
+                LMOJI_ORIGINY = CSng(scrnPosX - 36 * scaleX)
             End If
             LMOJI_ORIGINX = 225
             If fastGraph = False Then
