@@ -124,8 +124,7 @@ Module Ca200Sample
         ' are assigned.
         objForm.Enabled = False
         SetThreadPriority(GetCurrentThread, THREAD_PRIORITY_HIGHEST)
-        ' &H80 is the same value as HIGH_PRIORITY_CLASS.
-        SetPriorityClass(GetCurrentProcess(), &H80)
+        SetPriorityClass(GetCurrentProcess(), HIGH_PRIORITY_CLASS)
 
         ' Shown modelessly only for setup, then hidden and reopened below with Application.Run.
         objForm.Show()
@@ -149,9 +148,8 @@ Module Ca200Sample
         objForm.objCaControl.UpdateMemoryInfo()
 
         If CA_Type = "CA-210" Or CA_Type = "CA-310" Then
-            ' Modes 6 and 8 are DSP_FMA and DSP_JEITA; for these types they are switched back to
-            ' DSP_LXY.
-            If objCa.DisplayMode = 6 Or objCa.DisplayMode = 8 Then
+            ' For these types DSP_FMA and DSP_JEITA are switched back to DSP_LXY.
+            If objCa.DisplayMode = DSP_FMA Or objCa.DisplayMode = DSP_JEITA Then
                 objCa.DisplayMode = DSP_LXY
             End If
         End If

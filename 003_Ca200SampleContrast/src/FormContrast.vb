@@ -146,9 +146,9 @@ errCalzero:
 
 		'to avoid avelage log
         If CA_Type = "CA-210" OrElse CA_Type = "CA-310" Then
-            ' Only on CA-210 and CA-310 are display modes 6 and 8 forced to 0 before measuring.
-            If (objCa.DisplayMode = 6) OrElse (objCa.DisplayMode = 8) Then
-                objCa.DisplayMode = 0
+            ' Only on CA-210 and CA-310 are DSP_FMA and DSP_JEITA forced to DSP_LXY before measuring.
+            If (objCa.DisplayMode = DSP_FMA) OrElse (objCa.DisplayMode = DSP_JEITA) Then
+                objCa.DisplayMode = DSP_LXY
             End If
         End If
 
@@ -861,8 +861,7 @@ cacerror:
             lMeasureSpec = MSR_3x3
         End If
 
-        ' CheckState 1 is Checked.
-        If CheckContrast.CheckState = 1 Then
+        If CheckContrast.CheckState = System.Windows.Forms.CheckState.Checked Then
             lMeasureOption = MSR_CONTRAST
         Else
             lMeasureOption = MSR_UNIFORMITY_ONLY
