@@ -54,14 +54,14 @@ Partial Friend Class FormContrast
     Const DSP_XYGraph As Integer = 4
 
     Public Sub InitVGControl()
-        Dim b3 As Boolean
+        Dim bVGStarted As Boolean
 
         objVGControl = vgpanel.vgcontrolobj
         On Error GoTo vgerror
 
         Dim nChannel As Integer = 1
-        objVGControl.ControlInitialize(nChannel, b3)
-        If (b3) Then
+        objVGControl.ControlInitialize(nChannel, bVGStarted)
+        If (bVGStarted) Then
             vgpanel.Show()
             objVGControl.Visible = True
             Return
