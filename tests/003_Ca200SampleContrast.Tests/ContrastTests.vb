@@ -83,7 +83,7 @@ Public Class ContrastTests
     End Sub
 
     <Fact>
-    Public Sub U1_StartOpensTheFormWithTheCaAndVgPanels()
+    Public Sub StartOpensTheFormWithTheCaAndVgPanels()
         Dim texts = Run(Xyz(95.05, 100, 108.9), Sub(f)
                                                     Assert.True(Find(Of Control)(f, "ccpanel").Visible)
                                                     Assert.True(DirectCast(Member(f, "_objCaControl"), Form).Visible)
@@ -97,7 +97,7 @@ Public Class ContrastTests
     End Sub
 
     <Fact>
-    Public Sub U1_WithoutTheGeneratorTheVgPanelStaysHidden()
+    Public Sub WithoutTheGeneratorTheVgPanelStaysHidden()
         Dim texts = Run(Xyz(95.05, 100, 108.9), Sub(f)
                                                     Assert.False(Find(Of Control)(f, "vgpanel").Visible)
                                                     Assert.True(Find(Of CheckBox)(f, "CheckContrast").Enabled)
@@ -106,7 +106,7 @@ Public Class ContrastTests
     End Sub
 
     <Fact>
-    Public Sub U2_ZeroCalDropsTheLastReading()
+    Public Sub ZeroCalDropsTheLastReading()
         Run(Xyz(95.05, 100, 108.9), Sub(f)
                                         Dim ca = DirectCast(Member(program, "objCa"), CA200SRVRLib.Ca)
                                         ca.Measure()
@@ -117,7 +117,7 @@ Public Class ContrastTests
     End Sub
 
     <Fact>
-    Public Sub U3_Measure3x3WithContrastTakesWhiteThenBlackAtEachPoint()
+    Public Sub Measure3x3WithContrastTakesWhiteThenBlackAtEachPoint()
         Dim texts = Run(Contrast3x3(), Sub(f)
                                            Measure(f, True, True)
                                            Dim g = Find(Of DataGridView)(f, "grdDataList")
@@ -142,7 +142,7 @@ Public Class ContrastTests
 
     ''' <summary>Point 13 is green, far off the locus, so the stand-in gives it no temperature.</summary>
     <Fact>
-    Public Sub U3_Measure5x5UniformityOnlyTakesWhiteAlone()
+    Public Sub Measure5x5UniformityOnlyTakesWhiteAlone()
         Dim lv = Enumerable.Range(0, 25).Select(Function(i) 150 + 2.5 * i).ToArray()
         Dim readings = String.Concat(lv.Select(Function(y, i) If(i = 12, Xyz(y * 0.6, y, y * 0.3), Xyz(y * 0.9505, y, y * 1.089))))
         Dim texts = Run(readings, Sub(f)
@@ -163,7 +163,7 @@ Public Class ContrastTests
     End Sub
 
     <Fact>
-    Public Sub U4_TheBoardCyclesWhiteContrastBlackTemp()
+    Public Sub TheBoardCyclesWhiteContrastBlackTemp()
         Run(Contrast3x3(), Sub(f)
                                Measure(f, True, True)
                                Dim frame = Find(Of GroupBox)(f, "FrameUniformity")
@@ -189,20 +189,20 @@ Public Class ContrastTests
         Find(Of Button)(f, "CommandSave").PerformClick()
     End Sub
 
-    ''' <summary>Types "u5" into the save dialog and clicks Save after this tick; message boxes get OK.</summary>
-    Private Shared Sub SaveAsU5(d As Form)
+    ''' <summary>Types "contrast" into the save dialog and clicks Save after this tick; message boxes get OK.</summary>
+    Private Shared Sub SaveAsContrast(d As Form)
         If d.Text <> "Save As" Then d.DialogResult = DialogResult.OK : Exit Sub
-        d.Controls.OfType(Of ComboBox)().Single(Function(c) c.Text = "" OrElse c.Text = "u5").Text = "u5"
+        d.Controls.OfType(Of ComboBox)().Single(Function(c) c.Text = "" OrElse c.Text = "contrast").Text = "contrast"
         d.BeginInvoke(New Action(AddressOf d.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Save").PerformClick))
     End Sub
 
     <Fact>
-    Public Sub U5_SaveWritesTheCsv()
+    Public Sub SaveWritesTheCsv()
         Run(Contrast3x3(), Sub(f)
                                Measure(f, True, True)
                                ClickSave(f)
-                           End Sub, act:=AddressOf SaveAsU5)
-        Dim lines = File.ReadAllLines(Path.Combine(dir, "u5.csv"))
+                           End Sub, act:=AddressOf SaveAsContrast)
+        Dim lines = File.ReadAllLines(Path.Combine(dir, "contrast.csv"))
         Assert.Equal(31, lines.Length)
         Assert.Equal({"Contrast3x3", "No.,X,Y,Z,x,y,Lv,ud,vd,T,duv,Date,Time"}, lines.Take(2))
         Assert.StartsWith("001,190.10,200.00,217.80,0.3127,0.3290,200.0,0.1978,0.4683,", lines(2))
@@ -221,14 +221,14 @@ Public Class ContrastTests
     <Fact>
     Public Sub SaveToAFileThatCannotBeOpenedSaysSo()
         Dim texts As List(Of String)
-        Using File.Open(Path.Combine(dir, "u5.csv"), FileMode.Create, FileAccess.ReadWrite, FileShare.None)
+        Using File.Open(Path.Combine(dir, "contrast.csv"), FileMode.Create, FileAccess.ReadWrite, FileShare.None)
             texts = Run(Contrast3x3(), Sub(f)
                                            DirectCast(Member(f, "_cmdDiagSave"), SaveFileDialog).OverwritePrompt = False
                                            ClickSave(f)
-                                       End Sub, act:=AddressOf SaveAsU5)
+                                       End Sub, act:=AddressOf SaveAsContrast)
         End Using
         Assert.Contains("Not saved", texts.Last())
-        Assert.Equal(0, New FileInfo(Path.Combine(dir, "u5.csv")).Length)
+        Assert.Equal(0, New FileInfo(Path.Combine(dir, "contrast.csv")).Length)
     End Sub
 
     ''' <summary>Where "," is the decimal separator, ";" separates the fields.</summary>
@@ -240,18 +240,18 @@ Public Class ContrastTests
             Run(Contrast3x3(), Sub(f)
                                    Measure(f, True, False)
                                    ClickSave(f)
-                               End Sub, act:=AddressOf SaveAsU5)
+                               End Sub, act:=AddressOf SaveAsContrast)
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = kept
         End Try
-        Dim lines = File.ReadAllLines(Path.Combine(dir, "u5.csv"))
+        Dim lines = File.ReadAllLines(Path.Combine(dir, "contrast.csv"))
         Assert.Equal({"Uniformity3x3", "No.;X;Y;Z;x;y;Lv;ud;vd;T;duv;Date;Time"}, lines.Take(2))
         Assert.StartsWith("001;190,10;200,00;217,80;0,3127;", lines(2))
         Assert.Equal("White Average;White Min;White Max;White Uniformity", lines(11))
     End Sub
 
     <Fact>
-    Public Sub K2_TheSettingsDialogReachesTheFormThroughItsUpdateEvent()
+    Public Sub TheSettingsDialogReachesTheFormThroughItsUpdateEvent()
         Run(Xyz(95.05, 100, 108.9), Sub(f)
                                         Dim panel = Member(f, "_objCaControl")
                                         Dim update = DirectCast(Member(panel, "Update_RenamedEvent"), [Delegate])
