@@ -170,8 +170,8 @@ err_Ca200Sample:
 
         Dim strErrDesc As String = "Error from Ca200Sample_Contrast" & Chr(10) & Chr(13)
         strErrDesc &= Err.Description & Chr(10) & Chr(13)
-        ' Subtracts the &H80040000 base, so an error number of &H80040001 shows as 1.
-        strErrDesc &= "HRESULT " & (Err.Number - &H80040000)
+        ' Subtracts the vbObjectError base, so an error number of &H80040001 shows as 1.
+        strErrDesc &= "HRESULT " & (Err.Number - vbObjectError)
         Select Case MsgBox(strErrDesc, MsgBoxStyle.RetryCancel)
             Case MsgBoxResult.Retry
                 Resume
@@ -204,7 +204,7 @@ err_Ca200Sample:
 err_Ca200Sample:
         Dim strErrDesc As String = "Error from Ca200Sample_Contrast" & Chr(10) & Chr(13)
         strErrDesc &= Err.Description & Chr(10) & Chr(13)
-        strErrDesc &= "HRESULT " & (Err.Number - &H80040000)
+        strErrDesc &= "HRESULT " & (Err.Number - vbObjectError)
         Select Case MsgBox(strErrDesc, MsgBoxStyle.RetryCancel)
             Case MsgBoxResult.Retry
                 Resume

@@ -59,7 +59,7 @@ Partial Friend Class FormContrast
         objVGControl = vgpanel.vgcontrolobj
         On Error GoTo vgerror
 
-        Dim nChannel As Integer = 1
+        Dim nChannel As Integer = VGControl.ControlType.CA200
         objVGControl.ControlInitialize(nChannel, bVGStarted)
         If (bVGStarted) Then
             vgpanel.Show()
