@@ -590,7 +590,6 @@ cacerror:
     ''' separator, so numbers are not split across fields.
     ''' </summary>
     Private Function getCsvDelimiter() As String
-        Dim ci As System.Globalization.CultureInfo = System.Globalization.CultureInfo.CurrentCulture
         Dim separator As Char = Convert.ToChar(System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
         If Convert.ToString(separator) = "," Then
             Return ";"
