@@ -515,7 +515,7 @@ cacerror:
         Dim col As DataGridViewColumn
         Dim Cnt As Short
         Dim ListStr As String
-        Dim maxIdx As Short
+        Dim colIdx As Short
 
         CurRowSelected = 0
         CurRowSelectedStart = 0
@@ -564,17 +564,17 @@ cacerror:
         TmpListNo = 1
         grdDataList.FirstDisplayedScrollingRowIndex = 0
 
-        maxIdx = 0
+        colIdx = 0
         For Each col In grdDataList.Columns
             col.SortMode = DataGridViewColumnSortMode.NotSortable
             col.Resizable = DataGridViewTriState.NotSet
             ' Only the "No." column gets the grey background.
-            If maxIdx = 0 Then
+            If colIdx = 0 Then
                 col.DefaultCellStyle.BackColor = Color.FromArgb(240, 240, 240)
             Else
                 col.DefaultCellStyle.BackColor = Color.White
             End If
-            maxIdx += 1
+            colIdx += 1
         Next col
 
         grdDataList.MultiSelect = True
