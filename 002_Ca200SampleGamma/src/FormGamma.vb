@@ -309,7 +309,7 @@ ExceptionFailControl:
     '
     ' ====================================================================================================
     Sub SaveData()
-        Dim strPath As String
+        Dim strDelimiter As String
 
         Dim fullFilePath As String
         Dim FirstLine As String
@@ -330,8 +330,7 @@ ExceptionFailControl:
         Next j
 
 
-        ' strPath holds the list delimiter, not a path.
-        strPath = getCsvDelimiter()
+        strDelimiter = getCsvDelimiter()
 
         ' Up to the file's opening, any failure is skipped silently and the next statement runs.
         On Error Resume Next
@@ -367,18 +366,18 @@ ExceptionFailControl:
         PrintLine(intFileNo, "Gamma")
 
         'Save List
-        Print(intFileNo, "No." + strPath)
-        Print(intFileNo, "X" + strPath)
-        Print(intFileNo, "Y" + strPath)
-        Print(intFileNo, "Z" + strPath)
-        Print(intFileNo, "x" + strPath)
-        Print(intFileNo, "y" + strPath)
-        Print(intFileNo, gstrLvOrEv + strPath)
-        Print(intFileNo, "ud" + strPath)
-        Print(intFileNo, "vd" + strPath)
-        Print(intFileNo, "T" + strPath)
-        Print(intFileNo, "duv" + strPath)
-        Print(intFileNo, "Date" + strPath)
+        Print(intFileNo, "No." + strDelimiter)
+        Print(intFileNo, "X" + strDelimiter)
+        Print(intFileNo, "Y" + strDelimiter)
+        Print(intFileNo, "Z" + strDelimiter)
+        Print(intFileNo, "x" + strDelimiter)
+        Print(intFileNo, "y" + strDelimiter)
+        Print(intFileNo, gstrLvOrEv + strDelimiter)
+        Print(intFileNo, "ud" + strDelimiter)
+        Print(intFileNo, "vd" + strDelimiter)
+        Print(intFileNo, "T" + strDelimiter)
+        Print(intFileNo, "duv" + strDelimiter)
+        Print(intFileNo, "Date" + strDelimiter)
         PrintLine(intFileNo, "Time")
 
 
@@ -386,10 +385,10 @@ ExceptionFailControl:
         For j = CShort(1) To CShort(ListNo - 1)
 
             ' Rows are renumbered with three digits, for example 7 becomes "007".
-            Print(intFileNo, j.ToString("000") + strPath)
+            Print(intFileNo, j.ToString("000") + strDelimiter)
 
             For i = CShort(1) To CShort(11)
-                Print(intFileNo, myStringData(j, i) + strPath)
+                Print(intFileNo, myStringData(j, i) + strDelimiter)
             Next i
 
             PrintLine(intFileNo, myStringData(j, 12))
@@ -398,10 +397,10 @@ ExceptionFailControl:
 
         ' A second table follows the readings, holding the normalised gamma values per index for
         ' each colour.
-        Print(intFileNo, "No." + strPath)
-        Print(intFileNo, "Red" + strPath)
-        Print(intFileNo, "Green" + strPath)
-        Print(intFileNo, "Blue" + strPath)
+        Print(intFileNo, "No." + strDelimiter)
+        Print(intFileNo, "Red" + strDelimiter)
+        Print(intFileNo, "Green" + strDelimiter)
+        Print(intFileNo, "Blue" + strDelimiter)
         PrintLine(intFileNo, "White")
 
         'Gamma
@@ -415,10 +414,10 @@ ExceptionFailControl:
 
         For j = CShort(0) To CShort(i)
 
-            Print(intFileNo, j.ToString("000") & strPath)
+            Print(intFileNo, j.ToString("000") & strDelimiter)
             ' Single values are turned into text with the current culture. This matches the
             ' delimiter choice, so a decimal comma pairs with ";".
-            PrintLine(intFileNo, sRedGamma(j) & strPath & sGreenGamma(j) & strPath & sBlueGamma(j) & strPath & sWhiteGamma(j))
+            PrintLine(intFileNo, sRedGamma(j) & strDelimiter & sGreenGamma(j) & strDelimiter & sBlueGamma(j) & strDelimiter & sWhiteGamma(j))
 
         Next j
 
