@@ -893,11 +893,11 @@ ExceptionFailControl:
 
 
     Private Sub SetWait()
-        Dim delayDuration As Double
-        delayDuration = DateAndTime.Timer
+        Dim waitStart As Double
+        waitStart = DateAndTime.Timer
         ' DoEvents keeps the form responsive during the settle time, so a Stop click can set bStop
         ' and end the wait early.
-        While DateAndTime.Timer < (delayDuration + WaitTime)
+        While DateAndTime.Timer < (waitStart + WaitTime)
             System.Windows.Forms.Application.DoEvents()
             If bStop Then Exit While    '--
         End While
