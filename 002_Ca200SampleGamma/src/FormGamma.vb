@@ -625,7 +625,7 @@ ErrHand:
         bActivated = False
         shiftPressed = False
 
-        lSelectedRow0 = CInt(0)
+        lSelectedRow0 = 0
         bGraphDisplayEnabled = False
 
         On Error GoTo ExceptionFailControl
@@ -768,7 +768,7 @@ ExceptionFailControl:
     '
     Private Sub grdDataList_CellMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles grdDataList.CellMouseDown
         cellmouseDown = True
-        If e.RowIndex >= CInt(0) Then
+        If e.RowIndex >= 0 Then
             ' The previous anchor is kept so a Shift click can fall back to it in CellMouseUp.
             beforeClickCell = lSelectedRow0
             lSelectedRow0 = e.RowIndex 'row acquisition
@@ -785,7 +785,7 @@ ExceptionFailControl:
         grdDataList.ClearSelection()
 
         'Click outside grid 
-        If e.RowIndex < CInt(0) Then
+        If e.RowIndex < 0 Then
 
             'Area from first click to end 
             If CurRowSelectedStart > CurRowSelected Then
@@ -884,7 +884,7 @@ ExceptionFailControl:
         ' An empty box is allowed and gives no wait. Values above 600 are reset to 0.
         If TextIntervalSec.Text = "" Then
             'Check range 
-        ElseIf CInt(TextIntervalSec.Text) > CInt(600) Or CInt(TextIntervalSec.Text) < CInt(0) Then
+        ElseIf CInt(TextIntervalSec.Text) > 600 Or CInt(TextIntervalSec.Text) < 0 Then
             MsgBox("Interval Second 0-600")
             TextIntervalSec.Text = "0"
         End If
@@ -1111,10 +1111,10 @@ ExceptionFailControl:
 
 
         '---
-        scale(0) = CInt(1)
-        scale(1) = CInt(1)
-        scale(2) = CInt(1)
-        scale(3) = CInt(1)
+        scale(0) = 1
+        scale(1) = 1
+        scale(2) = 1
+        scale(3) = 1
 
         curveColor(0) = RGB(255, 0, 0)
         curveColor(1) = RGB(0, 255, 0)
@@ -1239,10 +1239,10 @@ ExceptionFailControl:
             x = ((i * x) + 50 - lStptX - 5) / twipstoPixX
             y = 241.25!
             ' The last line is labelled 255, the top video level, rather than 16 x 16.
-            If i = CInt(16) Then
+            If i = 16 Then
                 grafo.DrawString("255", fontC, solidB, x, y, Osf)
             Else
-                grafo.DrawString((CInt(16) * i).ToString("0"), fontC, solidB, x, y, Osf)
+                grafo.DrawString((16 * i).ToString("0"), fontC, solidB, x, y, Osf)
             End If
         Next i
 
@@ -1357,7 +1357,7 @@ ExceptionFail:
         grdDataList.FirstDisplayedScrollingRowIndex = 0
 
         'Red  
-        For j = CInt(0) To lMeasureSpec - CInt(1)
+        For j = 0 To lMeasureSpec - 1
             ' Color Measure .. Change VideoLevel. 
             If Ca200Sample.FormVisibleFlg = True Then
                 'color change 
@@ -1473,11 +1473,11 @@ ExceptionFail:
         ' extra point, so index 255 (level 255) is the divisor. A zero divisor gives NaN or
         ' infinity, which ClampSingleData and LimitMydata later turn into 0 or 1.
         If lMeasureSpec = MSR_256 Then
-            For j = 0 To lMeasureSpec - CInt(1)
-                sRedGamma(j) = sRedGamma(j) / sRedGamma(lMeasureSpec - CInt(1))
+            For j = 0 To lMeasureSpec - 1
+                sRedGamma(j) = sRedGamma(j) / sRedGamma(lMeasureSpec - 1)
             Next
         Else
-            For j = CInt(0) To lMeasureSpec
+            For j = 0 To lMeasureSpec
                 sRedGamma(j) = sRedGamma(j) / sRedGamma(lMeasureSpec)
             Next
         End If
@@ -1505,7 +1505,7 @@ ExceptionFail:
 
         System.Windows.Forms.Application.DoEvents()
 
-        For j = 0 To lMeasureSpec - CInt(1)
+        For j = 0 To lMeasureSpec - 1
 
             'Change VideoLevel. 
             If Ca200Sample.FormVisibleFlg = True Then
@@ -1618,11 +1618,11 @@ ExceptionFail:
         System.Windows.Forms.Application.DoEvents()
 
         If lMeasureSpec = MSR_256 Then
-            For j = 0 To lMeasureSpec - CInt(1)
+            For j = 0 To lMeasureSpec - 1
                 sGreenGamma(j) = sGreenGamma(j) / sGreenGamma(lMeasureSpec - 1)
             Next
         Else
-            For j = CInt(0) To lMeasureSpec
+            For j = 0 To lMeasureSpec
                 sGreenGamma(j) = sGreenGamma(j) / sGreenGamma(CShort(lMeasureSpec))
             Next
         End If
@@ -1648,7 +1648,7 @@ ExceptionFail:
 
         System.Windows.Forms.Application.DoEvents()
 
-        For j = 0 To lMeasureSpec - CInt(1)
+        For j = 0 To lMeasureSpec - 1
             If Ca200Sample.FormVisibleFlg = True Then
                 'color change 
                 FormWinPtn.SetWin(CShort(0), CShort(0), iPtn * j)
@@ -1757,11 +1757,11 @@ ExceptionFail:
         System.Windows.Forms.Application.DoEvents()
 
         If lMeasureSpec = MSR_256 Then
-            For j = 0 To lMeasureSpec - CInt(1)
-                sBlueGamma(j) = sBlueGamma(j) / sBlueGamma(lMeasureSpec - CInt(1))
+            For j = 0 To lMeasureSpec - 1
+                sBlueGamma(j) = sBlueGamma(j) / sBlueGamma(lMeasureSpec - 1)
             Next
         Else
-            For j = CInt(0) To lMeasureSpec
+            For j = 0 To lMeasureSpec
                 sBlueGamma(j) = sBlueGamma(j) / sBlueGamma(lMeasureSpec)
             Next
         End If
@@ -1904,11 +1904,11 @@ ExceptionFail:
         System.Windows.Forms.Application.DoEvents()
 
         If lMeasureSpec = MSR_256 Then
-            For j = 0 To lMeasureSpec - CInt(1)
-                sWhiteGamma(j) = sWhiteGamma(j) / sWhiteGamma(lMeasureSpec - CInt(1))
+            For j = 0 To lMeasureSpec - 1
+                sWhiteGamma(j) = sWhiteGamma(j) / sWhiteGamma(lMeasureSpec - 1)
             Next
         Else
-            For j = CInt(0) To lMeasureSpec
+            For j = 0 To lMeasureSpec
                 sWhiteGamma(j) = sWhiteGamma(j) / sWhiteGamma(lMeasureSpec)
             Next
         End If
