@@ -1400,7 +1400,7 @@ ExceptionFail:
             System.Windows.Forms.Application.DoEvents()
 
             '
-            Call SetGammaData(ListNo - CShort(1), 0)
+            Call SetGammaData(ListNo - CShort(1), CLR_RED)
             ' Scrolls so the row just written, index ListNo - 1, is the third visible row. For
             ' example, ListNo 10 puts row 7 at the top.
             If ListNo > CShort(3) Then grdDataList.FirstDisplayedScrollingRowIndex = ListNo - CShort(3)
@@ -1454,7 +1454,7 @@ ExceptionFail:
             ' lMeasureSpec - 1. For 16 steps it is index 16.
             sRedGamma(lMeasureSpec) = typCurrentMeasurementData.Sx
 
-            Call SetGammaData(ListNo - CShort(1), CShort(0))
+            Call SetGammaData(ListNo - CShort(1), CLR_RED)
             Call SetCurrentData()
 
             If ListNo > CShort(3) Then grdDataList.FirstDisplayedScrollingRowIndex = ListNo - CShort(3)
@@ -1550,7 +1550,7 @@ ExceptionFail:
             System.Windows.Forms.Application.DoEvents()
 
             '
-            Call SetGammaData(ListNo - CShort(1), 1)
+            Call SetGammaData(ListNo - CShort(1), CLR_GREEN)
 
             'Move to coherence position 
             If ListNo > CShort(3) Then grdDataList.FirstDisplayedScrollingRowIndex = ListNo - CShort(3)
@@ -1603,7 +1603,7 @@ ExceptionFail:
             typCurrentMeasurementData.LT = objProbe.T
 
             sGreenGamma(lMeasureSpec) = typCurrentMeasurementData.Sy
-            Call SetGammaData(ListNo - CShort(1), 1)
+            Call SetGammaData(ListNo - CShort(1), CLR_GREEN)
             Call SetCurrentData()
 
 
@@ -1694,7 +1694,7 @@ ExceptionFail:
             System.Windows.Forms.Application.DoEvents()
 
             '
-            Call SetGammaData(ListNo - CShort(1), 2)
+            Call SetGammaData(ListNo - CShort(1), CLR_BLUE)
 
             'Coherence value 
             If ListNo > CShort(3) Then grdDataList.FirstDisplayedScrollingRowIndex = ListNo - CShort(3)
@@ -1743,7 +1743,7 @@ ExceptionFail:
             ''
             sBlueGamma(lMeasureSpec) = typCurrentMeasurementData.Sz
 
-            Call SetGammaData(ListNo - CShort(1), 2)
+            Call SetGammaData(ListNo - CShort(1), CLR_BLUE)
             Call SetCurrentData()
 
             If ListNo > CShort(3) Then grdDataList.FirstDisplayedScrollingRowIndex = ListNo - CShort(3)
@@ -1834,7 +1834,7 @@ ExceptionFail:
             System.Windows.Forms.Application.DoEvents()
 
             'Graph add 
-            Call SetGammaData(ListNo - CShort(1), 3)
+            Call SetGammaData(ListNo - CShort(1), CLR_WHITE)
 
             'Coherence value    
             If ListNo > CShort(3) Then grdDataList.FirstDisplayedScrollingRowIndex = ListNo - CShort(3)
@@ -1888,7 +1888,7 @@ ExceptionFail:
             ''
             sWhiteGamma(lMeasureSpec) = typCurrentMeasurementData.Sy
 
-            Call SetGammaData(ListNo - CShort(1), 3)
+            Call SetGammaData(ListNo - CShort(1), CLR_WHITE)
             Call SetCurrentData()
 
             If ListNo > CShort(3) Then grdDataList.FirstDisplayedScrollingRowIndex = ListNo - CShort(3)
