@@ -484,7 +484,7 @@ ErrHand:
         msg = "Error from Ca200Sample_Gamma" & vbLf & vbCr
         msg = msg & Err.Description & vbLf & vbCr
         ' Shown as an offset from &H80040000, so an error number of &H80040001 displays as 1.
-        msg = msg & "HRESULT " & CStr(Err.Number - &H80040000)
+        msg = msg & "HRESULT " & CStr(Err.Number - vbObjectError)
         answer = MsgBox(msg, MsgBoxStyle.AbortRetryIgnore)
 
         ' Abort ends the whole program. Retry runs CalZero again. Ignore continues after the
