@@ -83,7 +83,7 @@ Public Class GammaRun
         File.WriteAllLines("r.txt", {"1 1 1"}.Concat(Sweep(16)).Concat(Sweep(16).Take(18)).Concat(Sweep(32)))
         Environment.SetEnvironmentVariable("CA200_READINGS", Path.Combine(Dir, "r.txt"))
         File.WriteAllText("COM1", "")
-        Dim job As String = "G1"
+        Dim job As String = "Start"
         Dim stopper As New Timer With {.Interval = 20}
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
@@ -111,9 +111,9 @@ Public Class GammaRun
                          Dim message = String.Join(" ", dialogs.Texts.Last().Replace("Ca200SampleGamma", "").Split({" "c}, StringSplitOptions.RemoveEmptyEntries).Skip(1))
                          If g.Text <> "Save As" Then Texts(job) = If(Texts.ContainsKey(job), Texts(job) & " | ", "") & message
                          Dim pattern = Application.OpenForms.OfType(Of FormWinPtn)().SingleOrDefault()
-                         If job = "G4" AndAlso pattern IsNot Nothing Then PatternColours.Add(pattern.BackColor)
+                         If job = "Pattern" AndAlso pattern IsNot Nothing Then PatternColours.Add(pattern.BackColor)
                          ' The pattern sweep is stopped at green, after its red and green have been seen.
-                         If job = "G4" AndAlso message = "Green Measure!" Then Invoke(Application.OpenForms.OfType(Of FormGamma)().Single(), "CommandStop_Click", Nothing, EventArgs.Empty)
+                         If job = "Pattern" AndAlso message = "Green Measure!" Then Invoke(Application.OpenForms.OfType(Of FormGamma)().Single(), "CommandStop_Click", Nothing, EventArgs.Empty)
                          If job = "Stop" AndAlso g.Text <> "Save As" Then stopper.Start()
                          If g.Text <> "Save As" Then g.DialogResult = DialogResult.OK : Exit Sub
                          ' Answered once: the dialog may still be up at the next tick.
@@ -151,50 +151,50 @@ Public Class GammaRun
 
     ''' <summary>The jobs in turn on the running form; next names the job that follows.</summary>
     Private Sub Jobs(f As FormGamma, [next] As Action(Of String))
-        Seen("G1") = {Find(Of Control)(f, "ccpanel").Visible, Find(Of Control)(f, "vgpanel").Visible,
+        Seen("Start") = {Find(Of Control)(f, "ccpanel").Visible, Find(Of Control)(f, "vgpanel").Visible,
                       Find(Of ColorSpaceControl.ColorSpaceControlWrapper)(f, "cscpanel").xycontrolobj Is f.xyControl1,
                       Find(Of CaControl.CaControlWrapper)(f, "ccpanel").cacontrolobj Is f.objCaControl}
-        Seen("G1 ref") = f._LabelRefData_0.Text & " " & f._LabelRefData_1.Text & " " & f._LabelRefData_2.Text
-        [next]("G2")
+        Seen("Start ref") = f._LabelRefData_0.Text & " " & f._LabelRefData_1.Text & " " & f._LabelRefData_2.Text
+        [next]("Zero cal")
         Dim ca = DirectCast(Member(program, "objCa"), CA200SRVRLib.Ca)
         ca.Measure()
         f.Command0Cal.PerformClick()
         Try
-            Seen("G2") = ca.SingleProbe.Lv
+            Seen("Zero cal") = ca.SingleProbe.Lv
         Catch ex As Exception
-            Seen("G2") = ex.Message
+            Seen("Zero cal") = ex.Message
         End Try
-        [next]("G7")
+        [next]("Interval")
         Dim results As New List(Of String)
         For Each entry In {"600", "", "601"}
             f.TextIntervalSec.Text = entry
             Invoke(f, "TextIntervalSec_Leave", f.TextIntervalSec, EventArgs.Empty)
             results.Add(f.TextIntervalSec.Text)
         Next
-        Seen("G7") = results.ToArray()
-        [next]("K2")
+        Seen("Interval") = results.ToArray()
+        [next]("Ca update")
         ca.SetLvxyCalData(3, 0.3F, 0.31F, 120)
         DirectCast(Member(f.objCaControl, "Update_RenamedEvent"), [Delegate]).DynamicInvoke(f.objCaControl, EventArgs.Empty)
-        Seen("K2") = f._LabelRefData_0.Text & " " & f._LabelRefData_1.Text & " " & f._LabelRefData_2.Text
-        [next]("G3")
+        Seen("Ca update") = f._LabelRefData_0.Text & " " & f._LabelRefData_1.Text & " " & f._LabelRefData_2.Text
+        [next]("Sweep")
         Measure(f, 16)
-        Seen("G3 grid") = Grid(f)
-        Seen("G3 points") = Enumerable.Range(0, 70).Select(Function(i) Point(f, i)).ToArray()
-        Seen("G3 gamma") = {"sRedGamma", "sGreenGamma", "sBlueGamma", "sWhiteGamma"}.Select(Function(n) DirectCast(DirectCast(Member(f, n), Single()).Clone(), Single())).ToArray()
-        Seen("G3 graph") = DirectCast(Member(f, "Mydata"), Single(,)).Clone()
-        Seen("G3 state") = {Find(Of Control)(f, "picGraph").Visible, f.xyControl1.Visible, f.CommandMeasure.Enabled, f.CommandStop.Enabled}
-        [next]("G5")
+        Seen("Sweep grid") = Grid(f)
+        Seen("Sweep points") = Enumerable.Range(0, 70).Select(Function(i) Point(f, i)).ToArray()
+        Seen("Sweep gamma") = {"sRedGamma", "sGreenGamma", "sBlueGamma", "sWhiteGamma"}.Select(Function(n) DirectCast(DirectCast(Member(f, n), Single()).Clone(), Single())).ToArray()
+        Seen("Sweep graph") = DirectCast(Member(f, "Mydata"), Single(,)).Clone()
+        Seen("Sweep state") = {Find(Of Control)(f, "picGraph").Visible, f.xyControl1.Visible, f.CommandMeasure.Enabled, f.CommandStop.Enabled}
+        [next]("Save")
         ' Mono's dialog opens in the folder it last showed, which need not exist.
         f.cmdDiagSave.InitialDirectory = Dir
         saveAs = "gamma.txt"
         f.CommandSave.PerformClick()
-        [next]("G5 locked")
+        [next]("Save locked")
         ' Another program holds the chosen file.
         Using lock As New FileStream(Path.Combine(Dir, "locked.csv"), FileMode.Create, FileAccess.ReadWrite, FileShare.None)
             saveAs = "locked.txt"
             f.CommandSave.PerformClick()
         End Using
-        [next]("G6")
+        [next]("Views")
         Dim views As New List(Of String)
         For i = 1 To 4
             Find(Of Button)(f, "DownBtn").PerformClick()
@@ -202,24 +202,24 @@ Public Class GammaRun
         Next
         Find(Of Button)(f, "UpBtn").PerformClick()
         views.Add(f._LabelData_0.Text)
-        Seen("G6 views") = views.ToArray()
+        Seen("Views data") = views.ToArray()
         Find(Of Button)(f, "ChangeBtnUp").PerformClick()
-        Seen("G6 toggle") = {f.xyControl1.Visible, Find(Of Control)(f, "picGraph").Visible}
+        Seen("Views toggle") = {f.xyControl1.Visible, Find(Of Control)(f, "picGraph").Visible}
         ' Pressed on row 2 and released on row 4.
         Dim g = Find(Of DataGridView)(f, "grdDataList")
         For Each ev In {"Down", "Up"}
             Invoke(f, "grdDataList_CellMouse" & ev, g, New DataGridViewCellMouseEventArgs(1, If(ev = "Down", 2, 4), 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)))
         Next
-        Seen("G6 rows") = g.SelectedRows.Cast(Of DataGridViewRow)().Select(Function(r) r.Index).OrderBy(Function(i) i).ToArray()
-        Seen("G6 points") = Enumerable.Range(2, 5).Select(Function(i) Point(f, i).Item1).ToArray()
+        Seen("Views rows") = g.SelectedRows.Cast(Of DataGridViewRow)().Select(Function(r) r.Index).OrderBy(Function(i) i).ToArray()
+        Seen("Views points") = Enumerable.Range(2, 5).Select(Function(i) Point(f, i).Item1).ToArray()
         Find(Of Button)(f, "ChangeBtnDown").PerformClick()
-        Seen("G6 toggle back") = {f.xyControl1.Visible, Find(Of Control)(f, "picGraph").Visible}
-        [next]("G4")
+        Seen("Views toggle back") = {f.xyControl1.Visible, Find(Of Control)(f, "picGraph").Visible}
+        [next]("Pattern")
         f.cmdWin.PerformClick()
-        Seen("G4 open") = {Application.OpenForms.OfType(Of FormWinPtn)().Single().Visible, CBool(Member(program, "FormVisibleFlg"))}
+        Seen("Pattern open") = {Application.OpenForms.OfType(Of FormWinPtn)().Single().Visible, CBool(Member(program, "FormVisibleFlg"))}
         Measure(f, 16)
         Application.OpenForms.OfType(Of FormWinPtn)().Single().Close()
-        Seen("G4 closed") = CBool(Member(program, "FormVisibleFlg"))
+        Seen("Pattern closed") = CBool(Member(program, "FormVisibleFlg"))
         [next]("Stop")
         Measure(f, 32)
         Seen("Stop grid") = Grid(f)
@@ -253,35 +253,35 @@ Public Class GammaTests
     End Function
 
     <Fact>
-    Public Sub G1_StartShowsThePanelsAndTheDiagram()
-        Assert.Equal({True, True, True, True}, run.Seen("G1"))
-        Assert.Equal("0.3127 0.329 100", run.Seen("G1 ref"))
-        Assert.Equal("0-Cal", run.Texts("G1"))
-        Assert.Equal({"PATTERN,1,50,50,20,20", "GVIDEOLEVEL,255,255,255", "GRAPHIC", "RED,ON", "GREEN,ON", "BLUE,ON"}, run.Sent("G1").Skip(18))
+    Public Sub StartShowsThePanelsAndTheDiagram()
+        Assert.Equal({True, True, True, True}, run.Seen("Start"))
+        Assert.Equal("0.3127 0.329 100", run.Seen("Start ref"))
+        Assert.Equal("0-Cal", run.Texts("Start"))
+        Assert.Equal({"PATTERN,1,50,50,20,20", "GVIDEOLEVEL,255,255,255", "GRAPHIC", "RED,ON", "GREEN,ON", "BLUE,ON"}, run.Sent("Start").Skip(18))
     End Sub
 
     <Fact>
-    Public Sub G2_ZeroCalClearsTheProbesReading()
-        Assert.Contains("No measurement data", CStr(run.Seen("G2")))
-        Assert.False(run.Texts.ContainsKey("G2"))
+    Public Sub ZeroCalClearsTheProbesReading()
+        Assert.Contains("No measurement data", CStr(run.Seen("Zero cal")))
+        Assert.False(run.Texts.ContainsKey("Zero cal"))
     End Sub
 
     <Fact>
-    Public Sub G3_SweepOf16StepsFillsGridDiagramAndGammaCurves()
-        Assert.Equal("Red Measure! | Green Measure! | Blue Measure! | White Measure!", run.Texts("G3"))
+    Public Sub SweepOf16StepsFillsGridDiagramAndGammaCurves()
+        Assert.Equal("Red Measure! | Green Measure! | Blue Measure! | White Measure!", run.Texts("Sweep"))
         ' White is set once more before its sweep.
         Dim expected = {"{0},0,0", "0,{0},0", "0,0,{0}", "255,255,255", "{0},{0},{0}"}.SelectMany(Function(p) If(p.StartsWith("2"), {"GVIDEOLEVEL," & p}, GammaRun.Levels(16).Select(Function(l) "GVIDEOLEVEL," & String.Format(p, l))))
-        Assert.Equal(expected, Levels("G3").Skip(Levels("K2").Length + 1))
-        Dim grid = DirectCast(run.Seen("G3 grid"), String()())
+        Assert.Equal(expected, Levels("Sweep").Skip(Levels("Ca update").Length + 1))
+        Dim grid = DirectCast(run.Seen("Sweep grid"), String()())
         Assert.Equal({"2", GammaRun.Reading(0, 16)(0).ToString("0.00")}, grid(1).Take(2))
         Assert.Equal("100.1", grid(67)(6))
         Assert.Null(grid(68)(1))
-        Dim points = DirectCast(run.Seen("G3 points"), Tuple(Of Boolean, Single)())
+        Dim points = DirectCast(run.Seen("Sweep points"), Tuple(Of Boolean, Single)())
         Assert.Equal(CSng(grid(20)(4)), points(21).Item2, 3)
         Assert.Equal(Enumerable.Range(0, 70).Select(Function(i) i >= 1 AndAlso i <= 68), points.Select(Function(p) p.Item1))
         ' Red keeps X, green Y, blue Z and white Y, each over its reading at 255; the graph plots them.
-        Dim gamma = DirectCast(run.Seen("G3 gamma"), Single()())
-        Dim graph = DirectCast(run.Seen("G3 graph"), Single(,))
+        Dim gamma = DirectCast(run.Seen("Sweep gamma"), Single()())
+        Dim graph = DirectCast(run.Seen("Sweep graph"), Single(,))
         For c = 0 To 3
             Dim k = If(c = 3, 1, c)
             For j = 0 To 16
@@ -289,66 +289,66 @@ Public Class GammaTests
                 Assert.Equal(gamma(c)(j), graph(j + 1, c + 1))
             Next
         Next
-        Assert.Equal({True, False, True, False}, run.Seen("G3 state"))
+        Assert.Equal({True, False, True, False}, run.Seen("Sweep state"))
     End Sub
 
     <Fact>
-    Public Sub G3_StopEndsA32StepSweepPartWay()
+    Public Sub StopEndsA32StepSweepPartWay()
         Dim grid = DirectCast(run.Seen("Stop grid"), String()())
         Dim rows = grid.TakeWhile(Function(r) r(1) IsNot Nothing).Count()
         Assert.InRange(rows, 10, 32)
         Assert.Equal("Red Measure!", run.Texts("Stop"))
-        Assert.Equal(GammaRun.Levels(32).Take(rows).Select(Function(l) "GVIDEOLEVEL," & l & ",0,0"), Levels("Stop").Skip(Levels("G4").Length + 1))
+        Assert.Equal(GammaRun.Levels(32).Take(rows).Select(Function(l) "GVIDEOLEVEL," & l & ",0,0"), Levels("Stop").Skip(Levels("Pattern").Length + 1))
         Assert.Equal({True, False, True}, run.Seen("Stop state"))
     End Sub
 
     <Fact>
-    Public Sub G4_PatternWindowIsColouredInsteadOfTheGenerator()
-        Assert.Equal({True, True}, run.Seen("G4 open"))
+    Public Sub PatternWindowIsColouredInsteadOfTheGenerator()
+        Assert.Equal({True, True}, run.Seen("Pattern open"))
         Assert.Equal({Color.FromArgb(255, 0, 0), Color.FromArgb(0, 255, 0)}, run.PatternColours)
-        Assert.Equal(Levels("G6").Length, Levels("G4").Length)
-        Assert.False(CBool(run.Seen("G4 closed")))
+        Assert.Equal(Levels("Views").Length, Levels("Pattern").Length)
+        Assert.False(CBool(run.Seen("Pattern closed")))
     End Sub
 
     <Fact>
-    Public Sub G5_SaveWritesTheReadingsAndTheGammaTable()
+    Public Sub SaveWritesTheReadingsAndTheGammaTable()
         Dim lines = File.ReadAllLines(Path.Combine(run.Dir, "gamma.csv"))
-        Dim grid = DirectCast(run.Seen("G3 grid"), String()())
+        Dim grid = DirectCast(run.Seen("Sweep grid"), String()())
         Assert.Equal(1 + 1 + 68 + 1 + 17, lines.Length)
         Assert.Equal({"Gamma", "No.,X,Y,Z,x,y,Lv,ud,vd,T,duv,Date,Time"}, lines.Take(2))
         For r = 0 To 67
             Assert.Equal((r + 1).ToString("000") & "," & String.Join(",", grid(r).Skip(1)), lines(2 + r))
         Next
         Assert.Equal("No.,Red,Green,Blue,White", lines(70))
-        Dim gamma = DirectCast(run.Seen("G3 gamma"), Single()())
+        Dim gamma = DirectCast(run.Seen("Sweep gamma"), Single()())
         Assert.Equal("008," & String.Join(",", gamma.Select(Function(g) g(8).ToString())), lines(79))
         Assert.Equal("016,1,1,1,1", lines(87))
     End Sub
 
     <Fact>
-    Public Sub G5_ALockedFileIsReported()
-        Assert.Contains("Error from Ca200Sample_Gamma", run.Texts("G5 locked"))
+    Public Sub ALockedFileIsReported()
+        Assert.Contains("Error from Ca200Sample_Gamma", run.Texts("Save locked"))
     End Sub
 
     <Fact>
-    Public Sub G6_ViewsCycleToggleAndMarkTheSelectedRows()
-        Assert.Equal({"T:06506", "ud:0.1978", "X:95.15", "x:0.3127", "X:"}, run.Seen("G6 views"))
-        Assert.Equal({True, False}, run.Seen("G6 toggle"))
-        Assert.Equal({2, 3, 4}, run.Seen("G6 rows"))
+    Public Sub ViewsCycleToggleAndMarkTheSelectedRows()
+        Assert.Equal({"T:06506", "ud:0.1978", "X:95.15", "x:0.3127", "X:"}, run.Seen("Views data"))
+        Assert.Equal({True, False}, run.Seen("Views toggle"))
+        Assert.Equal({2, 3, 4}, run.Seen("Views rows"))
         ' Rows 2 to 4 are points 3 to 5 on the diagram; only they stay shown.
-        Assert.Equal({False, True, True, True, False}, run.Seen("G6 points"))
-        Assert.Equal({False, True}, run.Seen("G6 toggle back"))
+        Assert.Equal({False, True, True, True, False}, run.Seen("Views points"))
+        Assert.Equal({False, True}, run.Seen("Views toggle back"))
     End Sub
 
     <Fact>
-    Public Sub G7_IntervalOutside0To600IsRefused()
-        Assert.Equal({"600", "", "0"}, run.Seen("G7"))
-        Assert.Equal("Interval Second 0-600", run.Texts("G7"))
+    Public Sub IntervalOutside0To600IsRefused()
+        Assert.Equal({"600", "", "0"}, run.Seen("Interval"))
+        Assert.Equal("Interval Second 0-600", run.Texts("Interval"))
     End Sub
 
     <Fact>
-    Public Sub K2_CaSettingsUpdateReachesTheForm()
-        Assert.Equal("0.3 0.31 120", run.Seen("K2"))
+    Public Sub CaSettingsUpdateReachesTheForm()
+        Assert.Equal("0.3 0.31 120", run.Seen("Ca update"))
     End Sub
 
     <Fact>
