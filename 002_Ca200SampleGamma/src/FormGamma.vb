@@ -265,7 +265,7 @@ ExceptionFailControl:
 
             'Column color settings 
             If ColumnCounter = CShort(0) Then
-                col.DefaultCellStyle.BackColor = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer), CType(CType(240, Byte), Integer))
+                col.DefaultCellStyle.BackColor = System.Drawing.Color.FromArgb(240, 240, 240)
             Else
                 col.DefaultCellStyle.BackColor = System.Drawing.Color.White
             End If
