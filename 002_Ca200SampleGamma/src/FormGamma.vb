@@ -295,7 +295,6 @@ ExceptionFailControl:
     Private Function getCsvDelimiter() As String
         ' A comma list separator would split numbers in cultures that use a decimal comma, so
         ' those cultures get ";" instead.
-        Dim ci As System.Globalization.CultureInfo = System.Globalization.CultureInfo.CurrentCulture
         Dim decSepChar As Char = System.Convert.ToChar(System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
         If decSepChar = "," Then
             Return ";"
