@@ -99,7 +99,7 @@ Public Class VGControlTests
     End Sub
 
     <Fact>
-    Public Sub V1_InitialiseSendsKeysAndTiming9AndEndStopsSending()
+    Public Sub InitialiseSendsKeysAndTiming9AndEndStopsSending()
         Assert.True(Start())
         Dim combo = Find(Of ComboBox)(vg, "ComboTimingData")
         Assert.Equal(13, combo.Items.Count)
@@ -112,7 +112,7 @@ Public Class VGControlTests
     End Sub
 
     <Fact>
-    Public Sub V1_WithoutThePortInitialiseIsFalseAndLaterCallsDoNothing()
+    Public Sub WithoutThePortInitialiseIsFalseAndLaterCallsDoNothing()
         Assert.False(Start(withPort:=False))
         vg.Pattern = 0
         vg.RedLevel = 10
@@ -121,7 +121,7 @@ Public Class VGControlTests
     End Sub
 
     <Fact>
-    Public Sub V2_PatternLevelsAndSwitchesAreSentAndOutOfRangeDropped()
+    Public Sub PatternLevelsAndSwitchesAreSentAndOutOfRangeDropped()
         Start()
         Dim n = Sent().Length
         vg.Pattern = 0
@@ -137,7 +137,7 @@ Public Class VGControlTests
     End Sub
 
     <Fact>
-    Public Sub V3_TimingChosenInTheComboIsSent()
+    Public Sub TimingChosenInTheComboIsSent()
         Start()
         Dim n = Sent().Length
         Find(Of ComboBox)(vg, "ComboTimingData").SelectedIndex = 2
@@ -146,7 +146,7 @@ Public Class VGControlTests
     End Sub
 
     <Fact>
-    Public Sub V4_ComButtonsSendTheirPatternsAndTheHostIsUsableAfterwards()
+    Public Sub ComButtonsSendTheirPatternsAndTheHostIsUsableAfterwards()
         Start()
         Dim n = Sent().Length
         UseCom(Sub(f)
@@ -170,7 +170,7 @@ Public Class VGControlTests
     End Sub
 
     <Fact>
-    Public Sub V4_ComListsEachTimingOnceAtEveryOpen()
+    Public Sub ComListsEachTimingOnceAtEveryOpen()
         Start()
         Dim listed As New List(Of String())
         For pass = 1 To 2
@@ -182,7 +182,7 @@ Public Class VGControlTests
     End Sub
 
     <Fact>
-    Public Sub V5_TimingEditRestoresARejectedFieldAndOkKeepsTheChangedTimingAsANewEntry()
+    Public Sub TimingEditRestoresARejectedFieldAndOkKeepsTheChangedTimingAsANewEntry()
         Start()
         Dim n = Sent().Length
         Dim restored = ""
@@ -211,7 +211,7 @@ Public Class VGControlTests
     End Sub
 
     <Fact>
-    Public Sub V6_PatternEditOkSendsTheSquare()
+    Public Sub PatternEditOkSendsTheSquare()
         Start()
         Dim n = Sent().Length
         UseCom(Sub(com) UseDialog(com, "cmdSqSet", "FrmSquaSet",
