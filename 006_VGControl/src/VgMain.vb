@@ -86,8 +86,7 @@ Module VgMain
     Dim RGBkey() As String = {"R_ON", "G_ON", "B_ON"}
 
     Private Sub Send(ByVal ParamArray values() As Object)
-        Dim strCommand As String = String.Join(",", values)
-        COM_Send(strCommand)
+        COM_Send(String.Join(",", values))
     End Sub
 
     ''' <summary>

@@ -71,7 +71,7 @@ Friend Class frmCom
 		
 		Call VgMain.RGBkeySet(RGB_R, RGB_G, RGB_B)
 		
-		VgMain.PatternSet("GRAPHIC", 100, 100, CInt(255), CInt(255), CInt(255))
+		VgMain.PatternSet("GRAPHIC", 100, 100, 255, 255, 255)
 		VgMain.Key.OPTION1 = False
 		VgMain.Key.OPTION2 = False
 		VgMain.Key.WINDOW = False

@@ -229,7 +229,7 @@ Friend Class frmPGset
         TempDataNew.V.Resolution = CShort(Val(Microsoft.VisualBasic.Left(strWk(3), InStr(strWk(3), "[") - 1)))
         TempDataNew.V.TotalPixel = CShort(Val(Microsoft.VisualBasic.Left(strWk(4), InStr(strWk(4), "[") - 1)))
 
-        TempDataNew.VideoLevel = CShort(Val(Microsoft.VisualBasic.Left(CStr(txtVlevel.Text), InStr(CStr(txtVlevel.Text), "[") - 1))) ' Output Settiong
+        TempDataNew.VideoLevel = CShort(Val(Microsoft.VisualBasic.Left(txtVlevel.Text, InStr(txtVlevel.Text, "[") - 1))) ' Output Settiong
 
         ' At most one button in each pair is checked, so at most one of these assignments runs.
         If getoptHS(0) = True Then TempDataNew.H.Polarity = 0
