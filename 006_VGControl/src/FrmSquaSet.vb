@@ -21,7 +21,7 @@ Friend Class FrmSquaSet
         If VgMain.Pat.SizeX > 100 Or VgMain.Pat.SizeY > 100 Then Exit Sub
         VgMain.Pat.X = CShort(Val(txtPosX.Text))
         VgMain.Pat.Y = CShort(Val(txtPosY.Text))
-        VgMain.SetPattern(1)
+        VgMain.SetPattern(Pattern.Color)
         Me.Close()
     End Sub
 

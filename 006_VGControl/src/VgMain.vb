@@ -133,7 +133,7 @@ Module VgMain
         Pat.Y = 50
         Pat.SizeX = 20
         Pat.SizeY = 20
-        iPtternType = 1
+        iPtternType = Pattern.Color
     End Sub
 
     Sub PgFile_read()
