@@ -85,7 +85,7 @@ Public Class CaControlTests
     End Function
 
     <Fact>
-    Public Sub K1_FirstUseMakesTheSettingsFileAndListsItsDataName()
+    Public Sub FirstUseMakesTheSettingsFileAndListsItsDataName()
         Dim panel As New CaControl
         Assert.True(File.Exists(IniPath))
         Assert.StartsWith("""DataName"",""DisplayMode""", File.ReadAllLines(IniPath)(0))
@@ -95,7 +95,7 @@ Public Class CaControlTests
     End Sub
 
     <Fact>
-    Public Sub K3_UpdateCaInfoAndUpdateMemoryInfoReadTheInstrument()
+    Public Sub UpdateCaInfoAndUpdateMemoryInfoReadTheInstrument()
         ca.Memory.ChannelNO = 5
         ca.Memory.SetChannelID("PANEL-A")
         ca.Memory.ChannelNO = 2
@@ -116,7 +116,7 @@ Public Class CaControlTests
     End Sub
 
     <Fact>
-    Public Sub K2_SetModeSendsTheChangedSettingsAndRaisesUpdate()
+    Public Sub SetModeSendsTheChangedSettingsAndRaisesUpdate()
         Dim panel = Hosted()
         panel.UpdateCaInfo()
         panel.UpdateMemoryInfo()
@@ -139,7 +139,7 @@ Public Class CaControlTests
     End Sub
 
     <Fact>
-    Public Sub K2_ClosingWithoutSetModeSendsNothing()
+    Public Sub ClosingWithoutSetModeSendsNothing()
         Dim panel = Hosted()
         panel.UpdateCaInfo()
         Dim updates = 0
@@ -155,7 +155,7 @@ Public Class CaControlTests
     End Sub
 
     <Fact>
-    Public Sub K3_AnInternalSyncFrequencyIsKeptAsIntMode()
+    Public Sub AnInternalSyncFrequencyIsKeptAsIntMode()
         ca.SyncMode = 59.94F
         Dim panel = Hosted()
         panel.UpdateCaInfo()
@@ -165,7 +165,7 @@ Public Class CaControlTests
     End Sub
 
     <Fact>
-    Public Sub K2_ARangeThatIsNoNumberIsReportedAndReset()
+    Public Sub ARangeThatIsNoNumberIsReportedAndReset()
         Dim panel = Hosted()
         panel.UpdateCaInfo()
         Dim shown As New List(Of String)
@@ -179,7 +179,7 @@ Public Class CaControlTests
     End Sub
 
     <Fact>
-    Public Sub K2_AVsyncWithTwoPointsIsReportedAndResetTo60()
+    Public Sub AVsyncWithTwoPointsIsReportedAndResetTo60()
         Dim panel = Hosted()
         panel.UpdateCaInfo()
         Dim shown = ""
@@ -194,7 +194,7 @@ Public Class CaControlTests
     End Sub
 
     <Fact>
-    Public Sub K1_ACommaCultureSavesFractionsThatLoadReadsBack()
+    Public Sub ACommaCultureSavesFractionsThatLoadReadsBack()
         Dim culture = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         Try
