@@ -266,8 +266,8 @@ Partial Public Class CaControl
             .Items.Clear()
             .Items.Add(CAL_D65_MSG)
             .Items.Add(CAL_9300_MSG)
-            ' lStdColor 1 (CAL_D65) selects 6500K. Any other value selects 9300K.
-            If lStdColor = 1 Then
+            ' CAL_D65 selects 6500K. Any other value selects 9300K.
+            If lStdColor = CAL_D65 Then
                 frmCaSetting.ComboDefaultStdVal.SelectedIndex = .Items.IndexOf(CAL_D65_MSG)
             Else
                 frmCaSetting.ComboDefaultStdVal.SelectedIndex = .Items.IndexOf(CAL_9300_MSG)
@@ -500,7 +500,7 @@ Partial Public Class CaControl
             Next intCount
             ' Update Brightness Unit
             Select Case BUNIT_CD
-                Case 0 'BUNIT_FL
+                Case BUNIT_FL
                     flag = frmCaSetting._OptionBrightnessUnit_0.Checked
                 Case Else
                     flag = frmCaSetting._OptionBrightnessUnit_1.Checked
@@ -518,7 +518,7 @@ Partial Public Class CaControl
             End If
             ' Update Display Digits
             Select Case DIGT_3
-                Case 0
+                Case DIGT_3
 
                     flag = frmCaSetting._OptionDisplayDigits_0.Checked
                 Case Else
@@ -687,8 +687,8 @@ Err:
             astrChannelID(lStr) = ""
         Next lStr
 
-        ' The default standard is 1, CAL_D65, which is shown as 6500K.
-        lStdColor = 1 ' CAL_D65
+        ' The default standard is CAL_D65, which is shown as 6500K.
+        lStdColor = CAL_D65
 
         'setting data for MEM CARD
         iniDirectoryPath = System.Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)
