@@ -1022,7 +1022,7 @@ Err:
             Loop
         Finally
             ' 後処理
-            If Not parser Is Nothing Then CType(parser, System.IDisposable).Dispose()
+            If Not parser Is Nothing Then parser.Dispose()
         End Try
 
         For intCount = 0 To CShort(iCaDataCount - 1)
